@@ -4,6 +4,32 @@ Imports System.Runtime.InteropServices
 Module Digitize_Utilities
 
 
+    'One array of data: digitized points of a channel, or the points of a display
+    Public Structure DataArray
+        Dim data() As Single
+        Dim numValidPts As Long
+        Dim numBufferPts As Long
+        Dim ptsPerXunit As Double 'points per x unit, e.g. points per second
+        Dim firstPt_Xunits As Double 'x value of the first point
+        Dim gcHandle As GCHandle
+        Dim pinnedAddress As Long 'address of data() while it is pinned for the driver
+        Dim arrayIsPinned As Boolean
+    End Structure
+
+    'One channel of the digitize list
+    Public Structure chAddr
+        Dim netNum As Byte
+        Dim deviceNum As Byte
+        Dim moduleNum As Byte
+        Dim chanNum As Byte
+        Dim chAddrDLL As chAddrP
+        Dim bNum As Short 'box that shows this channel, -1 = none
+        Dim dNum As Short 'display within that box, -1 = none
+        Dim massageType As Short
+        Dim runEndUser_SegmentProcessor As Short
+        Dim dataArrayY As DataArray
+    End Structure
+
     'Module EndUser_Module In endUser.dll will use these variables
 #Region "Api Read/Write Variables Used to Digitize Data"
     Public gNumScans As Long
@@ -735,6 +761,51 @@ CleanUp:
 
     End Function
 
+    '------------------------------------------------------------------------------------------------
+    'Job: This routine starts digitizing the channels of the digitize list. The gDigitizeProcessTimer
+    '     then services the incoming data, and DigitizeProcess_Stop() ends it.
+    '------------------------------------------------------------------------------------------------
+    Public Function DigitizeProcess_Start() As Short
+        Dim eq As Short 'eq = Error Type Query
+        Dim cNum As Integer
+        Dim boxNum, dispNum As Integer
+
+        DigitizeProcess_Start = 0 'no error
+        If (gNumDigiCh = 0) Then
+            MsgBox(gMessageThatWeShowWhenUserTrysToDigitizeWithNoChannelsEnabledForDigitizing)
+            Exit Function
+        End If
+        gPtsPerScan_currentData = gPtsPerScan_nextDigi
+        For cNum = 0 To (gNumDigiCh - 1)
+            DigitizeList_ResetDataArray(cNum)
+        Next
+        eq = VbDataBuffers_AttachToDLLUserBuffers(gNumDigiCh, gDigiChan, CInt(gPtsPerScan_currentData))
+        If (ErrorHere(eq, "VbDataBuffers_AttachToDLLUserBuffers()")) Then GoTo CleanUp
+        eq = Set_iNet_TIMING_Parameters_32or64(gSampleRate_nextDigi, gPtsPerScan_currentData, gNumScans, gContinuousScans, 2, 1, 1)
+        If (ErrorHere(eq, "Set_iNet_TIMING_Parameters_32or64()")) Then GoTo CleanUp
+        For boxNum = 0 To (gNumBoxes - 1)
+            For dispNum = 0 To (gBox(boxNum).numDisp - 1)
+                gBox(boxNum).disp(dispNum).clrBeforePlot = True
+            Next
+        Next
+        eq = PRESS_iNet_BUTTON(1)
+        If (ErrorHere(eq, "StartDigitizeCommand")) Then GoTo CleanUp
+        gSampleRate_currentData = GET_SAMPLE_RATE_IN_HZ(1)
+        gDigitizeProcessCtr = 0
+        gCurrentlyDigitizing = True
+        If (ValidObject(gStartStopButton)) Then gStartStopButton.Text = "Stop"
+
+        gDigitizeProcessTimer = New System.Windows.Forms.Timer
+        gDigitizeProcessTimer.Interval = 50
+        AddHandler gDigitizeProcessTimer.Tick, AddressOf gEndUser_CLASS.DigitizeProcess_Tick
+        gDigitizeProcessTimer.Start()
+        If (gWaitTillDigitizationCompletes) Then DigitizeProcess_WaitTillDone()
+        Exit Function
+CleanUp:
+        VbDataBuffers_DetachFromDLLUserBuffers(gNumDigiCh, gDigiChan)
+        DigitizeProcess_Start = eq
+    End Function
+
     Public Sub DigitizeProcess_WaitTillDone()
         Dim dt As Double
         'this time creates a max wait_till_done time equal to 3 seconds
@@ -742,6 +813,7 @@ CleanUp:
         ' This returns only when gCurrentlyDigitizing goes False. After 3 seconds the program ends
         ' only if the timer never ticked; once it has ticked, the wait has no time limit.
         Do
+            System.Windows.Forms.Application.DoEvents()
             If (dt < DateAndTime.Timer) Then
                 If (gDigitizeProcessCtr = 0) Then
                     EndProgram_iNet("The gDigitizeProcessTimer does not appear to be moving.")

@@ -273,6 +273,17 @@ Partial Friend Class EndUser_Window
 		Display_Utilities.METHOD_vPos_scroll_Change(Index)
 	End Sub
 	
+	' A key on a scroll bar acts like the end of a scroll.
+	Private Sub hPos_scroll_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs)
+		Dim Index As Short = hPos_scroll.GetIndex(eventSender)
+		hPos_scroll_Change(Index, hPos_scroll(Index).Value)
+	End Sub
+	
+	Private Sub vPos_scroll_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs)
+		Dim Index As Short = vPos_scroll.GetIndex(eventSender)
+		vPos_scroll_Change(Index, vPos_scroll(Index).Value)
+	End Sub
+	
 	Private Sub vPos_scroll_Scroll(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.ScrollEventArgs) Handles vPos_scroll.Scroll
 		Dim Index As Integer = vPos_scroll.GetIndex(eventSender)
 		Select Case eventArgs.Type

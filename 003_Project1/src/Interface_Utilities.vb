@@ -45,6 +45,28 @@ Module Interface_Utilities
     Public gWeAreRunningOn_64_bitWindows As Boolean 'Set in Load_instruNet_Driver_VB()
     'Name of the external DLL file that we are linking to
     Public Const iNet_DLL_file As String = "iNet32.dll"
+    'The driver's limits, filled by Get_iNet32_System_Limitations() in Initialize_instruNet_Software()
+    Public gMAX_NUM_settinggroup_PER_CHANNEL_iNet32dll As Short
+    Public gMAX_NUM_CHANNELS_PER_MODULE_iNet32dll As Short
+    Public gMAX_NUM_MODULES_PER_DEVICE_iNet32dll As Short
+    Public gMAX_NUM_DEVICES_PER_NETWORK_iNet32dll As Short
+    Public gMAX_NUM_NETWORKS_iNet32dll As Short
+    Public gMAX_NUM_OF_MODULES_PER_SYSTEM_iNet32dll As Short
+    Public gMAX_NUM_OF_DEVICES_PER_SYSTEM_iNet32dll As Short
+    Public gMAX_NUM_i4xx_CARD_CAGES_PER_NETWORK_iNet32dll As Short
+    Public gMAX_NUM_OF_CHANNELS_PER_SYSTEM_iNet32dll As Integer
+    Public gMAX_NUM_DIGI_CH_IN_SYSTEM_iNet32dll As Integer
+    Public gMAX_FLT32_PTS_IN_BUFFER_int64_iNet32dll As Int64
+    Public gMAX_BYTES_IN_BUFFER_int64_iNet32dll As Int64
+    'Ends each line that Print_to_TextBox() prints
+    Public gReturnStr As String = vbCrLf
+    'The driver's channel address, as the Declares pass it: 4 bytes, network first
+    <StructLayout(LayoutKind.Sequential)> Public Structure chAddrP
+        Dim netNum As Byte
+        Dim deviceNum As Byte
+        Dim moduleNum As Byte
+        Dim chanNum As Byte
+    End Structure
 #Region "instruNet API (alphabetically)"
     '-------------------------------------------------------------------
     'instruNet API
@@ -70,8 +92,8 @@ Module Interface_Utilities
     Public Declare Function SetField_cStr Lib "iNet32.DLL" (ByRef chAddrDLL As chAddrP, ByVal settingGroupNumOrType As Short, ByVal fieldNum As Short, ByVal cString_ByValWinOsPtr As Integer) As Short
     Public Declare Function LoadChannelAddress Lib "iNet32.DLL" (ByRef chAddressP As chAddrP, ByVal netNum As Byte, ByVal deviceNum As Byte, ByVal moduleNum As Byte, ByVal chanNum As Byte) As Short
     Public Declare Sub GetChannelAddress Lib "iNet32.DLL" (ByRef chAddrDLL As chAddrP, ByRef netNumP As Short, ByRef deviceNumP As Short, ByRef moduleNumP As Short, ByRef chanNumP As Short)
-    Public Declare Function Set_instruNet_Network_State Lib "iNet32.DLL" (ByVal dataAddressP_ByValWinOsPtr As Integer, ByVal numValidBytes As Integer) As Short
-    Public Declare Function Get_instruNet_Network_State Lib "iNet32.DLL" (ByVal dataAddressP_ByValWinOsPtr As Integer, ByVal arraySizeBytes As Integer, ByRef numValidBytesReturned_int32ByRef As Integer) As Short
+    Public Declare Function Set_instruNet_Network_State Lib "iNet32.DLL" (ByVal dataAddressP_ByValWinOsPtr As Int64, ByVal numValidBytes As Integer) As Short
+    Public Declare Function Get_instruNet_Network_State Lib "iNet32.DLL" (ByVal dataAddressP_ByValWinOsPtr As Int64, ByVal arraySizeBytes As Integer, ByRef numValidBytesReturned_int32ByRef As Integer) As Short
     Public Declare Function EnableChannelForDigitizing Lib "iNet32.DLL" (ByRef chAddrDLL As chAddrP) As Short
     Public Declare Function DisableAllChannelsForDigitizing Lib "iNet32.DLL" () As Short
     ''' <summary>
@@ -116,7 +138,7 @@ Module Interface_Utilities
     Public Declare Function iNet_int32 Lib "iNet32.DLL" (ByVal netNum As Byte, ByVal deviceNum As Byte, ByVal moduleNum As Byte, ByVal chanNum As Byte, ByVal settingGroupNumOrType As Short, ByVal fieldNum As Short, ByVal intention As Short, ByVal int32Value As Integer) As Integer
     Public Declare Function iNet_uint32 Lib "iNet32.DLL" (ByVal netNum As Byte, ByVal deviceNum As Byte, ByVal moduleNum As Byte, ByVal chanNum As Byte, ByVal settingGroupNumOrType As Short, ByVal fieldNum As Short, ByVal intention As Short, ByVal int32Value As Integer) As Integer
     Public Declare Function iNet_flt32 Lib "iNet32.DLL" (ByVal netNum As Byte, ByVal deviceNum As Byte, ByVal moduleNum As Byte, ByVal chanNum As Byte, ByVal settingGroupNumOrType As Short, ByVal fieldNum As Short, ByVal intention As Short, ByVal flt32Value As Single) As Single
-    Public Declare Function iNet_cString Lib "iNet32.DLL" (ByVal netNum As Byte, ByVal deviceNum As Byte, ByVal moduleNum As Byte, ByVal chanNum As Byte, ByVal settingGroupNumOrType As Short, ByVal fieldNum As Short, ByVal intention As Short, ByVal cString_ByValWinOsPtr As Integer) As Short
+    Public Declare Function iNet_cString Lib "iNet32.DLL" (ByVal netNum As Byte, ByVal deviceNum As Byte, ByVal moduleNum As Byte, ByVal chanNum As Byte, ByVal settingGroupNumOrType As Short, ByVal fieldNum As Short, ByVal intention As Short, ByVal cString_ByValWinOsPtr As Int64) As Short
     Public Declare Function iNet_DLL Lib "iNet32.DLL" (ByVal netNum As Byte, ByVal deviceNum As Byte, ByVal moduleNum As Byte, ByVal chanNum As Byte, ByVal settingGroupNumOrType As Short, ByVal fieldNum As Short, ByVal intention As Short, ByVal argType As Short, ByRef ptrToArg_ByRefWinOsPtr As Integer) As Short
     ''' <summary>
     ''' reset_instruNet_ is passed by value. The install flag and the network count come back
@@ -154,16 +176,122 @@ Module Interface_Utilities
     Public Declare Sub iNet_Poke_int16 Lib "iNet32.DLL" (ByRef address_fixed_at_32bits As Integer, ByVal int16value As Short)
     Public Declare Sub iNet_Poke_int32 Lib "iNet32.DLL" (ByRef address_fixed_at_32bits As Integer, ByVal int32Value As Integer)
     Public Declare Sub iNet_Poke_flt32 Lib "iNet32.DLL" (ByRef address_fixed_at_32bits As Integer, ByVal flt32Value As Single)
-    Public Declare Sub iNet_memcopy_32or64 Lib "iNet32.DLL" (ByVal srcAddr_ByValWinOsPtr As Integer, ByVal destAddr_ByValWinOsPtr As Integer, ByVal numBytes As Int64)
+    Public Declare Sub iNet_memcopy_32or64 Lib "iNet32.DLL" (ByVal srcAddr_ByValWinOsPtr As Int64, ByVal destAddr_ByValWinOsPtr As Int64, ByVal numBytes As Int64)
     Public Declare Sub iNet_memcopy Lib "iNet32.DLL" (ByVal srcAddr_ByValWinOsPtr As Integer, ByVal destAddr_ByValWinOsPtr As Integer, ByVal numBytes As Integer)
-    Public Declare Sub fft_DLL Lib "iNet32.DLL" (ByVal dataAddressP_ByValWinOsPtr As Integer, ByVal power As Short)
-    Public Declare Function MultiplyArrayByHammWindow_DLL Lib "iNet32.DLL" (ByVal dataAddressP_ByValWinOsPtr As Integer, ByVal power As Short) As Short
+    Public Declare Sub fft_DLL Lib "iNet32.DLL" (ByVal dataAddressP_ByValWinOsPtr As Int64, ByVal power As Short)
+    Public Declare Function MultiplyArrayByHammWindow_DLL Lib "iNet32.DLL" (ByVal dataAddressP_ByValWinOsPtr As Int64, ByVal power As Short) As Short
     Public Declare Function CalculateWindow_DLL Lib "iNet32.DLL" (ByVal numpts As Integer, ByVal wType As Short, ByVal windowAddressP_ByValWinOsPtr As Integer) As Short
     Public Declare Sub MultiplyTwoFlt32Arrays_DLL Lib "iNet32.DLL" (ByVal srcAddressP_ByValWinOsPtr As Integer, ByVal destAddressP_ByValWinOsPtr As Integer, ByVal numpts As Integer)
-    Public Declare Sub ComplexToMagnitudes_DLL Lib "iNet32.DLL" (ByVal dataAddressP_ByValWinOsPtr As Integer, ByVal numComplexPairs As Integer)
+    Public Declare Sub ComplexToMagnitudes_DLL Lib "iNet32.DLL" (ByVal dataAddressP_ByValWinOsPtr As Int64, ByVal numComplexPairs As Integer)
     Public Declare Sub MultConstantByArray_DLL Lib "iNet32.DLL" (ByVal srcAddressP_ByValWinOsPtr As Integer, ByVal destAddressP_ByValWinOsPtr As Integer, ByVal constant As Single, ByVal numpts As Integer)
     Public Declare Function Open_instruNet_Window Lib "iNet32.DLL" (ByVal iNetWindowType As Short, ByRef netNumP As Short, ByRef deviceNumP As Short, ByRef moduleNumP As Short, ByRef chanNumP As Short, ByRef settingGpP As Short, ByRef fieldNumP As Short, ByRef userPressedOkP As Short) As Short
 #End Region
+#Region "instruNet macros"
+    '-------------------------------------------------------------------
+    'Short-hand driver calls on one network, device, module, channel, setting group or field
+    Public Declare Function GET_NUMBER_OF_NETWORKS Lib "iNet32.DLL" () As Short
+    Public Declare Function GET_NUMBER_OF_DEVICES Lib "iNet32.DLL" (ByVal netNum As Short) As Short
+    Public Declare Function GET_NUMBER_OF_MODULES Lib "iNet32.DLL" (ByVal netNum As Short, ByVal deviceNum As Short) As Short
+    Public Declare Function GET_NUMBER_OF_CHANNELS Lib "iNet32.DLL" (ByVal netNum As Short, ByVal deviceNum As Short, ByVal moduleNum As Short) As Short
+    Public Declare Function GET_NUMBER_OF_SETTINGS Lib "iNet32.DLL" (ByVal netNum As Short, ByVal deviceNum As Short, ByVal moduleNum As Short, ByVal chanNum As Short) As Short
+    Public Declare Function GET_NUMBER_OF_FIELDS Lib "iNet32.DLL" (ByVal netNum As Short, ByVal deviceNum As Short, ByVal moduleNum As Short, ByVal chanNum As Short, ByVal settingGroupNumOrType As Short) As Short
+    Public Declare Function THIS_NETWORK_EXISTS Lib "iNet32.DLL" (ByVal netNum As Short) As Short
+    Public Declare Function THIS_DEVICE_EXISTS Lib "iNet32.DLL" (ByVal netNum As Short, ByVal deviceNum As Short) As Short
+    Public Declare Function THIS_MODULE_EXISTS Lib "iNet32.DLL" (ByVal netNum As Short, ByVal deviceNum As Short, ByVal moduleNum As Short) As Short
+    Public Declare Function THIS_CHANNEL_EXISTS Lib "iNet32.DLL" (ByVal netNum As Short, ByVal deviceNum As Short, ByVal moduleNum As Short, ByVal chanNum As Short) As Short
+    Public Declare Function THIS_SETTING_EXISTS Lib "iNet32.DLL" (ByVal netNum As Short, ByVal deviceNum As Short, ByVal moduleNum As Short, ByVal chanNum As Short, ByVal settingGroupNumOrType As Short) As Short
+    Public Declare Function THIS_FIELD_EXISTS Lib "iNet32.DLL" (ByVal netNum As Short, ByVal deviceNum As Short, ByVal moduleNum As Short, ByVal chanNum As Short, ByVal settingGroupNumOrType As Short, ByVal fieldNum As Short) As Short
+    Public Declare Function ENABLE_CHANNEL_DIGITIZATION Lib "iNet32.DLL" (ByVal netNum As Short, ByVal deviceNum As Short, ByVal moduleNum As Short, ByVal chanNum As Short) As Short
+    Public Declare Function DISABLE_CHANNEL_DIGITIZATION Lib "iNet32.DLL" (ByVal netNum As Short, ByVal deviceNum As Short, ByVal moduleNum As Short, ByVal chanNum As Short) As Short
+    Public Declare Function GET_SAMPLE_RATE_IN_HZ Lib "iNet32.DLL" (ByVal netNum As Short) As Double
+    Public Declare Function SET_SAMPLE_RATE_IN_HZ Lib "iNet32.DLL" (ByVal netNum As Short, ByVal sampleRate As Double) As Short
+    Public Declare Function GET_POINTS_PER_SCAN Lib "iNet32.DLL" (ByVal netNum As Short) As Int64
+    Public Declare Function SET_POINTS_PER_SCAN Lib "iNet32.DLL" (ByVal netNum As Short, ByVal pointsPerScan As Int64) As Short
+    Public Declare Function GET_NUMBER_OF_SCANS Lib "iNet32.DLL" (ByVal netNum As Short) As Int64
+    Public Declare Function SET_NUMBER_OF_SCANS Lib "iNet32.DLL" (ByVal netNum As Short, ByVal numberOfScans As Int64) As Short
+    Public Declare Function GET_SCAN_MODE Lib "iNet32.DLL" (ByVal netNum As Short) As Short
+    Public Declare Function SET_SCAN_MODE Lib "iNet32.DLL" (ByVal netNum As Short, ByVal scanMode As Short) As Short
+    Public Declare Function GET_NETWORK_BPS Lib "iNet32.DLL" (ByVal netNum As Short) As Integer
+    Public Declare Function CONTROLLER_IS_DIGITIZING Lib "iNet32.DLL" (ByVal netNum As Short) As Short
+    Public Declare Function SECONDS_SINCE_RESET Lib "iNet32.DLL" (ByVal netNum As Short) As Double
+    Public Declare Function SET_SAVE_DATA Lib "iNet32.DLL" (ByVal saveDataOption As Short) As Short
+    Public Declare Function SET_OVERFLOW_ALERT Lib "iNet32.DLL" (ByVal showAlertOnOverflow As Short) As Short
+    Public Declare Function SET_TRIGGER_MODE Lib "iNet32.DLL" (ByVal netNum As Short, ByVal triggerMode As Short) As Short
+    Public Declare Function SET_TRIGGER_THRESHOLD Lib "iNet32.DLL" (ByVal netNum As Short, ByVal triggerThreshold As Single) As Short
+    Public Declare Function SET_TRIGGER_SLOPE Lib "iNet32.DLL" (ByVal netNum As Short, ByVal triggerSlope As Short) As Short
+    Public Declare Function SET_TRIGGER_SOURCE Lib "iNet32.DLL" (ByVal netNum As Short, ByVal fieldNum As Short, ByVal newValue As Short) As Short
+    Public Declare Function GET_USER_INTERFACE_TYPE Lib "iNet32.DLL" (ByVal netNum As Short, ByVal deviceNum As Short, ByVal moduleNum As Short, ByVal chanNum As Short, ByVal settingGroupNumOrType As Short, ByVal fieldNum As Short) As Short
+    Public Declare Function GET_USER_INTERFACE_CATAGORY Lib "iNet32.DLL" (ByVal netNum As Short, ByVal deviceNum As Short, ByVal moduleNum As Short, ByVal chanNum As Short, ByVal settingGroupNumOrType As Short, ByVal fieldNum As Short) As Short
+    Public Declare Function GET_NATIVE_STORAGE_TYPE Lib "iNet32.DLL" (ByVal netNum As Short, ByVal deviceNum As Short, ByVal moduleNum As Short, ByVal chanNum As Short, ByVal settingGroupNumOrType As Short, ByVal fieldNum As Short) As Short
+    Public Declare Function GET_NUMBER_OF_POPUP_ITEMS Lib "iNet32.DLL" (ByVal netNum As Short, ByVal deviceNum As Short, ByVal moduleNum As Short, ByVal chanNum As Short, ByVal settingGroupNumOrType As Short, ByVal fieldNum As Short) As Short
+    Public Declare Function GET_CHANNEL_VALUE_FLT32 Lib "iNet32.DLL" (ByVal netNum As Short, ByVal deviceNum As Short, ByVal moduleNum As Short, ByVal chanNum As Short) As Single
+    Public Declare Function GET_CHANNEL_VALUE_INT32 Lib "iNet32.DLL" (ByVal netNum As Short, ByVal deviceNum As Short, ByVal moduleNum As Short, ByVal chanNum As Short) As Integer
+    Public Declare Function SET_CHANNEL_VALUE_FLT32 Lib "iNet32.DLL" (ByVal netNum As Short, ByVal deviceNum As Short, ByVal moduleNum As Short, ByVal chanNum As Short, ByVal flt32Value As Single) As Short
+    Public Declare Function SET_CHANNEL_VALUE_INT32 Lib "iNet32.DLL" (ByVal netNum As Short, ByVal deviceNum As Short, ByVal moduleNum As Short, ByVal chanNum As Short, ByVal int32Value As Integer) As Short
+    Public Declare Function GET_CHANNEL_IN_OR_OUT_DIRECTION Lib "iNet32.DLL" (ByVal netNum As Short, ByVal deviceNum As Short, ByVal moduleNum As Short, ByVal chanNum As Short) As Short
+    Public Declare Function GET_CHANNEL_TYPE Lib "iNet32.DLL" (ByVal netNum As Short, ByVal deviceNum As Short, ByVal moduleNum As Short, ByVal chanNum As Short) As Short
+    Public Declare Function GET_CHANNEL_CATEGORY Lib "iNet32.DLL" (ByVal netNum As Short, ByVal deviceNum As Short, ByVal moduleNum As Short, ByVal chanNum As Short) As Short
+    Public Declare Function GET_CHANNEL_DIRECTION_FLAGS Lib "iNet32.DLL" (ByVal netNum As Short, ByVal deviceNum As Short, ByVal moduleNum As Short, ByVal chanNum As Short) As Integer
+    Public Declare Function GET_CHANNEL_APPLICATION_FLAGS Lib "iNet32.DLL" (ByVal netNum As Short, ByVal deviceNum As Short, ByVal moduleNum As Short, ByVal chanNum As Short) As Integer
+    Public Declare Function GET_CHANNEL_DIGITIZEABLE Lib "iNet32.DLL" (ByVal netNum As Short, ByVal deviceNum As Short, ByVal moduleNum As Short, ByVal chanNum As Short) As Short
+    Public Declare Function GET_MODULE_MODEL_NUMBER Lib "iNet32.DLL" (ByVal netNum As Short, ByVal deviceNum As Short, ByVal moduleNum As Short) As Short
+    Public Declare Function GET_MODULE_TYPE Lib "iNet32.DLL" (ByVal netNum As Short, ByVal deviceNum As Short, ByVal moduleNum As Short) As Short
+    Public Declare Function GET_MODULE_PCB_TEMPERATURE_C Lib "iNet32.DLL" (ByVal netNum As Short, ByVal deviceNum As Short, ByVal moduleNum As Short) As Single
+    Public Declare Function GET_MODULE_REFERENCE_VOLTAGE_READBACK Lib "iNet32.DLL" (ByVal netNum As Short, ByVal deviceNum As Short, ByVal moduleNum As Short) As Single
+    Public Declare Function GET_MODULE_HARDWARE_STATUS_FLAGS Lib "iNet32.DLL" (ByVal netNum As Short, ByVal deviceNum As Short, ByVal moduleNum As Short) As Short
+    Public Declare Function GET_MODULE_ON_OFF_SIMULATION_STATE Lib "iNet32.DLL" (ByVal netNum As Short, ByVal deviceNum As Short, ByVal moduleNum As Short) As Short
+    Public Declare Function GET_MODULE_FULL_ACCURACY_STATUS Lib "iNet32.DLL" (ByVal netNum As Short, ByVal deviceNum As Short, ByVal moduleNum As Short) As Short
+    Public Declare Function GET_WIRING_BOX_MODEL_NUMBER Lib "iNet32.DLL" (ByVal netNum As Short, ByVal deviceNum As Short, ByVal moduleNum As Short) As Short
+    Public Declare Function GET_WIRING_BOX_TEMPERATURE_C Lib "iNet32.DLL" (ByVal netNum As Short, ByVal deviceNum As Short, ByVal moduleNum As Short) As Single
+    Public Declare Function DONT_SHOW_MESSAGE_DIALOG_UPON_ERROR Lib "iNet32.DLL" () As Short
+    Public Declare Function SHOW_MESSAGE_DIALOG_UPON_ERROR Lib "iNet32.DLL" () As Short
+    Public Declare Function GET_SHOW_MESSAGE_UPON_ERROR_STATUS Lib "iNet32.DLL" () As Short
+    Public Declare Function PRESS_iNet_BUTTON Lib "iNet32.DLL" (ByVal buttonNum As Short) As Short
+    Public Declare Function SET_UP_DIGITIZATION Lib "iNet32.DLL" () As Short
+    Public Declare Function DRIVER_IS_INSTALLED Lib "iNet32.DLL" () As Short
+#End Region
+    Public Function GET_CHANNEL_NAME(ByVal netNum As Short, ByVal deviceNum As Short, ByVal moduleNum As Short, ByVal chanNum As Short) As String
+        Dim channelName As String = ""
+        iNet_VB_cString(netNum, deviceNum, moduleNum, chanNum, -6, 3, 1, channelName)
+        GET_CHANNEL_NAME = channelName
+    End Function
+    Public Function GET_CHANNEL_VALUE_VbString(ByVal netNum As Short, ByVal deviceNum As Short, ByVal moduleNum As Short, ByVal chanNum As Short, ByRef VB_string As String) As Short
+        GET_CHANNEL_VALUE_VbString = iNet_VB_cString(netNum, deviceNum, moduleNum, chanNum, -6, 1, 1, VB_string)
+    End Function
+    'Returns the names of the network, device, module, channel, setting group and field of one address, in that order
+    Public Sub GET_ARRAY_OF_ADDRESS_NAMES_VB(ByVal netNum As Short, ByVal deviceNum As Short, ByVal moduleNum As Short, ByVal chanNum As Short, ByVal settingGroupNumOrType As Short, ByVal fieldNum As Short, ByRef names() As String)
+        Dim address() As Short = {netNum, deviceNum, moduleNum, chanNum, settingGroupNumOrType, fieldNum}
+        Dim level, i As Short
+        Dim cut(5) As Short
+        For level = 0 To 5
+            For i = 0 To 5
+                cut(i) = IIf(i <= level, address(i), 0)
+            Next i
+            names(level) = ""
+            iNet_VB_cString(cut(0), cut(1), cut(2), cut(3), cut(4), cut(5), 3, names(level))
+        Next level
+    End Sub
+    Public Function Get_List_of_Voltage_Input_Channels__VB(ByRef chAddr_Array() As chAddrP, ByRef start_chAddrP As chAddrP, ByVal start_Nth_Channel_base0 As Short, ByVal numOfChannels_requested As Short, ByVal includeChannels_VoltageMeasurementPlus As Short, ByVal includeChannels_VoltageMeasurementMinus As Short, ByVal only_include_channels_that_SUPPORT_high_speed_digitize As Short, ByVal only_include_channels_that_are_currently_ENABLED_FOR_high_speed_digitize As Short, ByVal return_all_channels_and_ignore_search_criteria As Short, ByVal return_a_maxium_of_one_channel_per_module As Short, ByRef numOfChannelsFound As Short) As Boolean
+        Get_List_of_Voltage_Input_Channels__VB = (0 = Get_List_of_Voltage_Input_Channels(chAddr_Array(0), (chAddr_Array.GetUpperBound(0) + 1) * 4, start_chAddrP, start_Nth_Channel_base0, numOfChannels_requested, includeChannels_VoltageMeasurementPlus, includeChannels_VoltageMeasurementMinus, only_include_channels_that_SUPPORT_high_speed_digitize, only_include_channels_that_are_currently_ENABLED_FOR_high_speed_digitize, return_all_channels_and_ignore_search_criteria, return_a_maxium_of_one_channel_per_module, numOfChannelsFound))
+    End Function
+    Public Function Get_List_of_Voltage_Output_Channels__VB(ByRef chAddr_Array() As chAddrP, ByRef start_chAddrP As chAddrP, ByVal start_Nth_Channel_base0 As Short, ByVal numOfChannels_requested As Short, ByVal only_include_channels_that_support_high_speed_digitize As Short, ByRef numOfChannelsFound As Short) As Boolean
+        Get_List_of_Voltage_Output_Channels__VB = (0 = Get_List_of_Voltage_Output_Channels(chAddr_Array(0), (chAddr_Array.GetUpperBound(0) + 1) * 4, start_chAddrP, start_Nth_Channel_base0, numOfChannels_requested, only_include_channels_that_support_high_speed_digitize, numOfChannelsFound))
+    End Function
+    Public Function Get_M_Channels_starting_At_The_Nth_Channel_WithinTheEntireSystem__VB(ByRef chAddr_Array() As chAddrP, ByRef start_chAddrP As chAddrP, ByVal start_Nth_Channel_base0 As Short, ByVal numOfChannels_requested As Short, ByRef numOfChannelsFound As Short) As Boolean
+        Get_M_Channels_starting_At_The_Nth_Channel_WithinTheEntireSystem__VB = (0 = Get_M_Channels_starting_At_The_Nth_Channel_WithinTheEntireSystem(chAddr_Array(0), (chAddr_Array.GetUpperBound(0) + 1) * 4, start_chAddrP, start_Nth_Channel_base0, numOfChannels_requested, numOfChannelsFound))
+    End Function
+    Sub iNet_OpenTextWindow_instrunet_vb_help()
+        TextWindow.DefInstance.OpenTextWindow("c:\Program files\instruNet\Programming Interfaces\Visual Basic .Net\Working with Visual BASIC .Net.txt", "VB Help", 0)
+    End Sub
+    'True when the object exists
+    Function ValidObject(ByVal obj As Object) As Boolean
+        ValidObject = Not IsNothing(obj)
+    End Function
+    'A readable number for reports, e.g. 3.99951
+    Function NumToStr(ByVal value As Double) As String
+        NumToStr = Format(value, "0.#####")
+    End Function
+
     ''' <summary>
     ''' Intention 1 is not iLoad, so iNet_VB_cString reads the field from the driver and hands it
     ''' back in arg_VB_string.
@@ -305,7 +433,7 @@ Get_iWp_LicenseState_Safe_err:
         Dim dest_handle As GCHandle
         src_Ptr = VbFlt32Array_to_Address(src_flt32, src_handle)
         dest_Ptr = VbFlt32Array_to_Address(dest_flt32, dest_handle)
-        iNet_memcopy_32or64(CInt(src_Ptr), CInt(dest_Ptr), numFlt32Pts * 4)
+        iNet_memcopy_32or64(src_Ptr, dest_Ptr, numFlt32Pts * 4)
         src_handle.Free()
         dest_handle.Free()
     End Sub
@@ -314,7 +442,7 @@ Get_iWp_LicenseState_Safe_err:
         Dim src_Ptr As Int64
         Dim src_handle As GCHandle
         src_Ptr = VbFlt32Array_to_Address(src_flt32, src_handle)
-        iNet_memcopy_32or64(CInt(src_Ptr), CInt(destAddr), numFlt32Pts * 4)
+        iNet_memcopy_32or64(src_Ptr, destAddr, numFlt32Pts * 4)
         src_handle.Free()
     End Sub
     Sub iNet_memcopy_addr_flt32(ByVal srcAddr As Int64, ByRef dest_flt32() As Single, ByVal numFlt32Pts As Long)
@@ -322,7 +450,7 @@ Get_iWp_LicenseState_Safe_err:
         Dim dest_Ptr As Int64
         Dim dest_handle As GCHandle
         dest_Ptr = VbFlt32Array_to_Address(dest_flt32, dest_handle)
-        iNet_memcopy_32or64(CInt(srcAddr), CInt(dest_Ptr), numFlt32Pts * 4)
+        iNet_memcopy_32or64(srcAddr, dest_Ptr, numFlt32Pts * 4)
         dest_handle.Free()
     End Sub
     ''' <summary>
@@ -343,8 +471,7 @@ Get_iWp_LicenseState_Safe_err:
         Dim dest_handle As GCHandle
         Dim ptrInt32 As Integer
         dest_Ptr = VbFlt32Array_to_Address(dest_flt32, dest_handle)
-        ptrInt32 = CInt(dest_Ptr)
-        fft_DLL(ptrInt32, power)
+        fft_DLL(dest_Ptr, power)
         dest_handle.Free()
     End Sub
     Function MultiplyArrayByHammWindow_VB(ByRef dest_flt32() As Single, ByVal power As Short) As Short
@@ -352,8 +479,7 @@ Get_iWp_LicenseState_Safe_err:
         Dim dest_handle As GCHandle
         Dim ptrInt32 As Integer
         dest_Ptr = VbFlt32Array_to_Address(dest_flt32, dest_handle)
-        ptrInt32 = CInt(dest_Ptr)
-        MultiplyArrayByHammWindow_VB = MultiplyArrayByHammWindow_DLL(ptrInt32, power)
+        MultiplyArrayByHammWindow_VB = MultiplyArrayByHammWindow_DLL(dest_Ptr, power)
         dest_handle.Free()
     End Function
     Function CalculateWindow_VB(ByVal numpts As Integer, ByVal wType As Short, ByRef dest_flt32() As Single) As Short
@@ -386,8 +512,7 @@ Get_iWp_LicenseState_Safe_err:
         Dim dest_handle As GCHandle
         Dim ptrInt32 As Integer
         dest_Ptr = VbFlt32Array_to_Address(dest_flt32, dest_handle)
-        ptrInt32 = CInt(dest_Ptr)
-        ComplexToMagnitudes_DLL(ptrInt32, numComplexPairs)
+        ComplexToMagnitudes_DLL(dest_Ptr, numComplexPairs)
         dest_handle.Free()
     End Sub
     Sub MultConstantByArray_VB(ByRef src_flt32() As Single, ByRef dest_flt32() As Single, ByVal constant As Single, ByVal numFlt32Pts As Long)

@@ -103,6 +103,14 @@ Partial Friend Class instruNet_Setup_Dialog
 
         DefInstance.Close()
     End Sub
+    ' Fills the fields and pop-ups from the settings that OK_button_Click writes back.
+    Private Sub instruNet_Setup_Dialog_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+        ptsPerScan_field.Text = CStr(gPtsPerScan_nextDigi)
+        NumOfScans_Field.Text = CStr(gNumScans)
+        SampleRate_field.Text = CStr(gSampleRate_nextDigi)
+        ContScans_Popup.SelectedIndex = IIf(gContinuousScans <> 0, 0, 1)
+        ProcessSegOrScan.SelectedIndex = IIf(gProcessSegmentsInsteadOfScans, 1, 0)
+    End Sub
     Private Sub TriggerSetup_Button_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TriggerSetup_Button.Click
         Call Open_instruNet_Window_VB(10)
     End Sub

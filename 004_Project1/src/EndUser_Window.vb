@@ -452,6 +452,17 @@ BadFile:
 	Private Sub vPos_scroll_Change(ByRef Index As Integer, ByVal newScrollValue As Integer)
 		Call METHOD_vPos_scroll_Change(Index)
 	End Sub
+	' A key on a scroll bar acts like the end of a scroll.
+	Private Sub hPos_scroll_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs)
+		Dim Index As Integer = hPos_scroll.GetIndex(eventSender)
+		hPos_scroll_Change(Index, hPos_scroll(Index).Value)
+	End Sub
+	
+	Private Sub vPos_scroll_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs)
+		Dim Index As Integer = vPos_scroll.GetIndex(eventSender)
+		vPos_scroll_Change(Index, vPos_scroll(Index).Value)
+	End Sub
+	
 	Private Sub vPos_scroll_Scroll(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.ScrollEventArgs) Handles vPos_scroll.Scroll
 		Dim Index As Integer = vPos_scroll.GetIndex(eventSender)
 		Select Case eventArgs.Type

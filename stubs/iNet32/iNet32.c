@@ -1,0 +1,1 @@
+/* Stand-in for the iNet32 driver: being written. */
