@@ -496,10 +496,15 @@ Module Display_Utilities
     End Sub
 
     Private Sub Print_All_DisplayBoxes_Page(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs)
-        Dim scale As Single = Math.Min(1.0!, e.MarginBounds.Width / gEndUser_FORM.ClientSize.Width)
-        e.Graphics.TranslateTransform(e.MarginBounds.Left, e.MarginBounds.Top)
-        e.Graphics.ScaleTransform(scale, scale)
-        Redraw_AllBoxes(e.Graphics)
+        ' The boxes are drawn into a picture of the window's size, which the page then holds.
+        Using picture As New Bitmap(gEndUser_FORM.ClientSize.Width, gEndUser_FORM.ClientSize.Height)
+            Using g As Graphics = Graphics.FromImage(picture)
+                g.Clear(Color.White)
+                Redraw_AllBoxes(g)
+            End Using
+            Dim scale As Single = Math.Min(e.MarginBounds.Width / picture.Width, e.MarginBounds.Height / picture.Height)
+            e.Graphics.DrawImage(picture, e.MarginBounds.Left, e.MarginBounds.Top, picture.Width * scale, picture.Height * scale)
+        End Using
         e.HasMorePages = False
     End Sub
 

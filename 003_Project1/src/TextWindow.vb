@@ -40,5 +40,6 @@ Partial Friend Class TextWindow
 		Me.Text = title
 		Me.Show()
 		Me.Activate()
+		TheText.Select(0, 0)
 	End Sub
 End Class
