@@ -191,8 +191,8 @@ Partial Friend Class EndUser_Window
 				  gDigiChan(0).dataArrayY.data(xPtNum)
 				gBox(dispBox_VB).disp(dispDisp_VB).dataArrayY.data(xPtNum) = _
 				  gDigiChan(1).dataArrayY.data(xPtNum)
-				gBox(dispBox_VB).disp(dispDisp_VB).dataArrayX.numValidPts = segmentEnd_ptNum
-				gBox(dispBox_VB).disp(dispDisp_VB).dataArrayY.numValidPts = segmentEnd_ptNum
+				gBox(dispBox_VB).disp(dispDisp_VB).dataArrayX.numValidPts = segmentEnd_ptNum + 1
+				gBox(dispBox_VB).disp(dispDisp_VB).dataArrayY.numValidPts = segmentEnd_ptNum + 1
 			Next
 			If segmentStart_ptNum = 0 Then
 				Call Plot_Clear_OneDisp(plotBoxNum, plotDispNum, gEndUser_GRAPHICS)

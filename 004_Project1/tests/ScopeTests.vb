@@ -245,7 +245,7 @@ Public Class ScopeTests
 		Dim fft As DataArray = gBox(1).disp(0).dataArrayY, xy As Display = gBox(2).disp(0)
 		Assert.Equal({1024.0, 1.024, 0, 0, 1000}, {fft.numValidPts, fft.ptsPerXunit, fft.firstPt_Xunits, gBox(1).disp(0).dispLeft_xEU, gBox(1).disp(0).dispRight_xEU})
 		Assert.Equal(10, Array.IndexOf(fft.data, fft.data.Take(1024).Max()))
-		Assert.Equal({2048, 2051}, {xy.dataArrayX.numBufferPts, xy.dataArrayX.data.Length})
+		Assert.Equal({2048, 2051, 2048}, {xy.dataArrayX.numBufferPts, xy.dataArrayX.data.Length, xy.dataArrayY.numValidPts})
 		Assert.Equal(gDigiChan(0).dataArrayY.data.Take(2048), xy.dataArrayX.data.Take(2048))
 		Assert.Equal(gDigiChan(1).dataArrayY.data.Take(2048), xy.dataArrayY.data.Take(2048))
 	End Sub
