@@ -3,15 +3,6 @@
 Public Class ExampleOneTests
     Private Shared firstStartNotes, firstStartMessages As List(Of String)
 
-    Private Shared Function Window() As EndUser_Window
-        If Not EndUser_Window.DefInstance.Visible Then
-            DialogAnswerer.Answer()
-            EndUser_Window.DefInstance.Show()
-            Application.DoEvents()
-        End If
-        Return EndUser_Window.DefInstance
-    End Function
-
     Private Shared Function NotesLines() As List(Of String)
         Return Window().Notes.Items.Cast(Of Object).Select(Function(item) CStr(item)).ToList()
     End Function

@@ -469,7 +469,6 @@ Get_iWp_LicenseState_Safe_err:
     Sub fft_VB(ByRef dest_flt32() As Single, ByVal power As Short)
         Dim dest_Ptr As Int64
         Dim dest_handle As GCHandle
-        Dim ptrInt32 As Integer
         dest_Ptr = VbFlt32Array_to_Address(dest_flt32, dest_handle)
         fft_DLL(dest_Ptr, power)
         dest_handle.Free()
@@ -477,7 +476,6 @@ Get_iWp_LicenseState_Safe_err:
     Function MultiplyArrayByHammWindow_VB(ByRef dest_flt32() As Single, ByVal power As Short) As Short
         Dim dest_Ptr As Int64
         Dim dest_handle As GCHandle
-        Dim ptrInt32 As Integer
         dest_Ptr = VbFlt32Array_to_Address(dest_flt32, dest_handle)
         MultiplyArrayByHammWindow_VB = MultiplyArrayByHammWindow_DLL(dest_Ptr, power)
         dest_handle.Free()
@@ -510,7 +508,6 @@ Get_iWp_LicenseState_Safe_err:
     Sub ComplexToMagnitudes_VB(ByRef dest_flt32() As Single, ByVal numComplexPairs As Short)
         Dim dest_Ptr As Int64
         Dim dest_handle As GCHandle
-        Dim ptrInt32 As Integer
         dest_Ptr = VbFlt32Array_to_Address(dest_flt32, dest_handle)
         ComplexToMagnitudes_DLL(dest_Ptr, numComplexPairs)
         dest_handle.Free()

@@ -1,4 +1,5 @@
-' Test helper: answers the modal MsgBox and InputBox dialogs that the programs show, from a timer on
+' Test helpers, shared by the three test projects (each compiles them against its own program).
+' DialogAnswerer answers the modal MsgBox and InputBox dialogs that the programs show, from a timer on
 ' the test's thread, and keeps the text of every message box.
 Public Class DialogAnswerer
     Public Shared ReadOnly Messages As New List(Of String)
@@ -34,3 +35,37 @@ Public Class DialogAnswerer
         Next
     End Sub
 End Class
+
+' The program's window, shown once and never closed (closing it runs End), and the Setup dialog.
+Friend Module TestWindow
+    Function Window() As EndUser_Window
+        If Not EndUser_Window.DefInstance.Visible Then
+            DialogAnswerer.Answer()
+            EndUser_Window.DefInstance.Show()
+            Application.DoEvents()
+        End If
+        Return EndUser_Window.DefInstance
+    End Function
+
+    ' Drives the modal Setup dialog from a timer on the test's thread and returns what it showed.
+    Function RunSetup(ByVal ptsPerScan As String, ByVal sampleRate As String, ByVal numScans As String, ByVal pressOk As Boolean) As String()
+        Dim shown() As String = Nothing
+        Dim dialogTimer As New Timer With {.Interval = 50}
+        AddHandler dialogTimer.Tick,
+            Sub(sender As Object, e As EventArgs)
+                Dim dialog As instruNet_Setup_Dialog = Application.OpenForms.OfType(Of instruNet_Setup_Dialog).FirstOrDefault()
+                If dialog Is Nothing OrElse Not dialog.Visible Then Exit Sub
+                dialogTimer.Stop()
+                shown = {dialog.ptsPerScan_field.Text, dialog.SampleRate_field.Text, dialog.NumOfScans_Field.Text, dialog.ContScans_Popup.Text, dialog.ProcessSegOrScan.Text}
+                dialog.ptsPerScan_field.Text = ptsPerScan
+                dialog.SampleRate_field.Text = sampleRate
+                dialog.NumOfScans_Field.Text = numScans
+                If pressOk Then dialog.OK_button.PerformClick() Else dialog.Cancel_button.PerformClick()
+            End Sub
+        dialogTimer.Start()
+        Dim setupWindow As Object = Window() ' 001's window has no Setup button
+        setupWindow.Setup_Button.PerformClick()
+        dialogTimer.Dispose()
+        Return shown
+    End Function
+End Module

@@ -2,40 +2,10 @@
 ' and never closed: closing it would run End.
 Public Class InstrumentTests
 
-    Private Shared Function Window() As EndUser_Window
-        If Not EndUser_Window.DefInstance.Visible Then
-            DialogAnswerer.Answer()
-            EndUser_Window.DefInstance.Show()
-            Application.DoEvents()
-        End If
-        Return EndUser_Window.DefInstance
-    End Function
-
     ' The channels of the shipped Network page window file: Vin+ 1 and Vin+ 2.
     Private Shared Sub PressChannels()
         Window().Channels_Button.PerformClick()
     End Sub
-
-    ' Drives the modal Setup dialog from a timer on the test's thread and returns what it showed.
-    Private Shared Function RunSetup(ByVal ptsPerScan As String, ByVal sampleRate As String, ByVal numScans As String, ByVal pressOk As Boolean) As String()
-        Dim shown() As String = Nothing
-        Dim dialogTimer As New Timer With {.Interval = 50}
-        AddHandler dialogTimer.Tick,
-            Sub(sender As Object, e As EventArgs)
-                Dim dialog As instruNet_Setup_Dialog = Application.OpenForms.OfType(Of instruNet_Setup_Dialog).FirstOrDefault()
-                If dialog Is Nothing OrElse Not dialog.Visible Then Exit Sub
-                dialogTimer.Stop()
-                shown = {dialog.ptsPerScan_field.Text, dialog.SampleRate_field.Text, dialog.NumOfScans_Field.Text, dialog.ContScans_Popup.Text, dialog.ProcessSegOrScan.Text}
-                dialog.ptsPerScan_field.Text = ptsPerScan
-                dialog.SampleRate_field.Text = sampleRate
-                dialog.NumOfScans_Field.Text = numScans
-                If pressOk Then dialog.OK_button.PerformClick() Else dialog.Cancel_button.PerformClick()
-            End Sub
-        dialogTimer.Start()
-        Window().Setup_Button.PerformClick()
-        dialogTimer.Dispose()
-        Return shown
-    End Function
 
     Private Shared Sub WaitWhileDigitizing(ByVal seconds As Double)
         Dim limit As Date = Now.AddSeconds(seconds)

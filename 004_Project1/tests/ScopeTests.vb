@@ -1,16 +1,7 @@
 ' The jobs of 004's window ("Scope") through its own code on the driver stand-in. The window is shown
-' once and never closed (closing runs End). Print is left to 003's tests: it is the same shared code.
+' once and never closed (closing runs End).
 Public Class ScopeTests
 	Private Const Hidden = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
-
-	Private Shared Function Window() As EndUser_Window
-		If Not EndUser_Window.DefInstance.Visible Then
-			DialogAnswerer.Answer()
-			EndUser_Window.DefInstance.Show()
-			Application.DoEvents()
-		End If
-		Return EndUser_Window.DefInstance
-	End Function
 
 	Private Shared ReadOnly Results() As String = {"Min", "Max", "Min_PtNum", "Max_PtNum"}
 
@@ -30,21 +21,6 @@ Public Class ScopeTests
 		Next
 	End Sub
 
-	' Answers the modal Setup dialog from a timer on the test's thread.
-	Private Shared Sub Setup(points As Integer, rate As Integer, scans As Integer, Optional ok As Boolean = True)
-		Dim t As New Timer With {.Interval = 50}
-		AddHandler t.Tick, Sub()
-			Dim d = Application.OpenForms.OfType(Of instruNet_Setup_Dialog).FirstOrDefault()
-			If d Is Nothing OrElse Not d.Visible Then Exit Sub
-			t.Stop()
-			d.ptsPerScan_field.Text = points : d.SampleRate_field.Text = rate : d.NumOfScans_Field.Text = scans
-			If ok Then d.OK_button.PerformClick() Else d.Cancel_button.PerformClick()
-		End Sub
-		t.Start()
-		Window().Setup_Button.PerformClick()
-		t.Dispose()
-	End Sub
-
 	Private Shared Sub Wait(seconds As Double, Optional untilIdle As Boolean = True)
 		Dim limit As Date = Now.AddSeconds(seconds)
 		While Now < limit AndAlso (gCurrentlyDigitizing OrElse Not untilIdle)
@@ -56,7 +32,7 @@ Public Class ScopeTests
 
 	Private Shared Sub Run(points As Integer, rate As Integer, scans As Integer)
 		FreshStart()
-		Setup(points, rate, scans)
+		RunSetup(points, rate, scans, True)
 		Window().StartStopButton.PerformClick()
 		Wait(points * scans / rate + 10)
 	End Sub
@@ -143,12 +119,12 @@ Public Class ScopeTests
 	<Fact>
 	Public Sub Setup_OkRebuildsTheDisplaysWithTheNewSettingsAndCancelKeepsThem()
 		FreshStart()
-		Setup(2048, 2000, 1)
+		RunSetup(2048, 2000, 1, True)
 		Assert.Equal({2048.0, 2000}, {gPtsPerScan_nextDigi, gSampleRate_nextDigi})
 		Assert.Equal({3, 2, 2}, {gNumBoxes, gNumDigiCh, gBox(0).numDisp})
 		Dim fft As Display = gBox(1).disp(0)
 		Assert.Equal({1.024, 1024, 1.024, 1000, 2048}, {gBox(0).disp(1).dispRight_xEU, fft.dataArrayY.numValidPts, fft.dataArrayY.ptsPerXunit, fft.dispRight_xEU, gBox(2).disp(0).dataArrayY.numBufferPts})
-		Setup(4096, 500, 3, False)
+		RunSetup(4096, 500, 3, False)
 		Assert.Equal({2048.0, 2000, 1}, {gPtsPerScan_nextDigi, gSampleRate_nextDigi, gNumScans})
 		Assert.Equal({3, 2}, {gNumBoxes, gBox(0).numDisp})
 	End Sub
