@@ -135,15 +135,20 @@ Module Display_Utilities
         disp.dispBot_yEu = IIf(disp.displayType = 1, 0, -10)
     End Sub
 
+    'The y data a display shows: its digitize channel's, or its own
+    Private Function Disp_DataY(ByRef disp As Display) As DataArray
+        If (disp.displayType = 0) Then Return gDigiChan(disp.cNum).dataArrayY
+        Return disp.dataArrayY
+    End Function
+
     'The x span of all of a display's data ("xy": -10..10)
     Private Sub Disp_FullSpan(ByRef disp As Display, ByRef firstX As Double, ByRef lastX As Double)
-        Dim arr As DataArray
         If (disp.displayType = 2) Then
             firstX = -10
             lastX = 10
             Exit Sub
         End If
-        If (disp.displayType = 0) Then arr = gDigiChan(disp.cNum).dataArrayY Else arr = disp.dataArrayY
+        Dim arr As DataArray = Disp_DataY(disp)
         firstX = arr.firstPt_Xunits
         lastX = firstX + arr.numValidPts / arr.ptsPerXunit
     End Sub
@@ -244,7 +249,9 @@ Module Display_Utilities
         g.DrawString(NumToStr(disp.dispLeft_xEU), gLabelFont, Brushes.Black, plot.Left, plot.Bottom + 1)
         Dim rightLabel As String = NumToStr(disp.dispRight_xEU)
         g.DrawString(rightLabel, gLabelFont, Brushes.Black, plot.Right - g.MeasureString(rightLabel, gLabelFont).Width, plot.Bottom + 1)
-        g.DrawString(disp.name, gLabelFont, New SolidBrush(gTraceColors(dispNum Mod gTraceColors.Length)), plot.Left + 2, plot.Top + 1)
+        Using nameBrush As New SolidBrush(gTraceColors(dispNum Mod gTraceColors.Length))
+            g.DrawString(disp.name, gLabelFont, nameBrush, plot.Left + 2, plot.Top + 1)
+        End Using
     End Sub
 
     '+++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++
@@ -252,11 +259,10 @@ Module Display_Utilities
     '      before firstPt and clipped to the display's plot area.
     '+++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++
     Sub Plot_Segment_OneDisp(ByVal boxNum As Short, ByVal dispNum As Short, ByRef box As DisplayBox, ByRef disp As Display, ByVal firstPt As Long, ByVal lastPt As Long, ByRef g As Graphics)
-        Dim arrY As DataArray
+        Dim arrY As DataArray = Disp_DataY(disp)
         Dim ptNum As Long
         Dim x As Double
         If IsNothing(g) Then Exit Sub
-        If (disp.displayType = 0) Then arrY = gDigiChan(disp.cNum).dataArrayY Else arrY = disp.dataArrayY
         If IsNothing(arrY.data) Then Exit Sub
         If (disp.displayType = 2) AndAlso IsNothing(disp.dataArrayX.data) Then Exit Sub
         If (firstPt > 0) Then firstPt = firstPt - 1
@@ -292,7 +298,7 @@ Module Display_Utilities
             g.DrawString(.title, gLabelFont, Brushes.Black, .rect.Left + 2, .rect.Top + 2)
             For dispNum = 0 To .numDisp - 1
                 Grid_Draw_OneDisp(boxNum, dispNum, gBox(boxNum), .disp(dispNum), g)
-                If (.disp(dispNum).displayType = 0) Then lastPt = gDigiChan(.disp(dispNum).cNum).dataArrayY.numValidPts - 1 Else lastPt = .disp(dispNum).dataArrayY.numValidPts - 1
+                lastPt = Disp_DataY(.disp(dispNum)).numValidPts - 1
                 Plot_Segment_OneDisp(boxNum, dispNum, gBox(boxNum), .disp(dispNum), 0, lastPt, g)
             Next
         End With
@@ -359,9 +365,8 @@ Module Display_Utilities
 
     'The x and y of a display's data at a marker; False when the marker is past the data
     Function Marker_Value_OneDisp(ByRef disp As Display, ByVal fraction As Double, ByRef x As Double, ByRef y As Double) As Boolean
-        Dim arrY As DataArray
+        Dim arrY As DataArray = Disp_DataY(disp)
         Dim ptNum As Long
-        If (disp.displayType = 0) Then arrY = gDigiChan(disp.cNum).dataArrayY Else arrY = disp.dataArrayY
         If IsNothing(arrY.data) Then Return False
         If (disp.displayType = 2) Then
             ptNum = CLng(fraction * (arrY.numValidPts - 1))
