@@ -419,14 +419,15 @@ Module Display_Utilities
     'Sets each display's y window to the given height, centred by the v scroll bar on its default range
     Private Sub Box_Set_Y_Windows(ByVal boxNum As Short, ByVal heightFactor As Double)
         Dim dispNum As Short
-        Dim defaultTop, defaultBot, height, middle As Double
+        Dim defaults As Display
+        Dim height, middle As Double
         With gBox(boxNum)
             .vPos_scroll_lastValue = .vPos_scroll.Value
             For dispNum = 0 To .numDisp - 1
-                defaultTop = 10
-                defaultBot = IIf(.disp(dispNum).displayType = 1, 0, -10)
+                defaults = .disp(dispNum)
+                Disp_DefaultWindows(defaults)
                 height = (.disp(dispNum).dispTop_yEu - .disp(dispNum).dispBot_yEu) * heightFactor
-                middle = (defaultTop + defaultBot) / 2 - (.vPos_scroll_lastValue - kScrollMiddle) / (kScrollMiddle + 1) * (defaultTop - defaultBot) / 2
+                middle = (defaults.dispTop_yEu + defaults.dispBot_yEu) / 2 - (.vPos_scroll_lastValue - kScrollMiddle) / (kScrollMiddle + 1) * (defaults.dispTop_yEu - defaults.dispBot_yEu) / 2
                 .disp(dispNum).dispTop_yEu = middle + height / 2
                 .disp(dispNum).dispBot_yEu = middle - height / 2
             Next

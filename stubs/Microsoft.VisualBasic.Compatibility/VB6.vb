@@ -6,18 +6,15 @@ Option Explicit On
 
 Namespace Microsoft.VisualBasic.Compatibility.VB6
 
-    ' One control array: members are stored by index; their events are raised with the member as sender.
-    Public MustInherit Class BaseControlArray
+    ' One control array of T: members are stored by index; their events are raised with the member as sender.
+    Public MustInherit Class BaseControlArray(Of T As Control)
         Inherits System.ComponentModel.Component
         Implements System.ComponentModel.ISupportInitialize
 
-        Protected members As New System.Collections.Generic.SortedDictionary(Of Short, Control)
+        Private members As New System.Collections.Generic.SortedDictionary(Of Short, T)
 
         Public Event Click As EventHandler
         Public Event KeyDown As KeyEventHandler
-
-        Public Sub New()
-        End Sub
 
         Public Sub New(ByVal Container As System.ComponentModel.IContainer)
             Container.Add(Me)
@@ -29,7 +26,7 @@ Namespace Microsoft.VisualBasic.Compatibility.VB6
         Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
         End Sub
 
-        Public Sub SetIndex(ByVal o As Control, ByVal Index As Short)
+        Public Sub SetIndex(ByVal o As T, ByVal Index As Short)
             members(Index) = o
             AddHandler o.Click, AddressOf OnMemberClick
             AddHandler o.KeyDown, AddressOf OnMemberKeyDown
@@ -37,13 +34,19 @@ Namespace Microsoft.VisualBasic.Compatibility.VB6
         End Sub
 
         Public Function GetIndex(ByVal o As Control) As Short
-            For Each pair As System.Collections.Generic.KeyValuePair(Of Short, Control) In members
+            For Each pair As System.Collections.Generic.KeyValuePair(Of Short, T) In members
                 If pair.Value Is o Then Return pair.Key
             Next
             Return -1
         End Function
 
-        Protected Overridable Sub HookMember(ByVal o As Control)
+        Default Public ReadOnly Property Item(ByVal Index As Short) As T
+            Get
+                Return members(Index)
+            End Get
+        End Property
+
+        Protected Overridable Sub HookMember(ByVal o As T)
         End Sub
 
         Private Sub OnMemberClick(ByVal sender As Object, ByVal e As EventArgs)
@@ -56,38 +59,28 @@ Namespace Microsoft.VisualBasic.Compatibility.VB6
     End Class
 
     Public Class ButtonArray
-        Inherits BaseControlArray
+        Inherits BaseControlArray(Of Button)
         Public Sub New(ByVal Container As System.ComponentModel.IContainer)
             MyBase.New(Container)
         End Sub
-        Default Public ReadOnly Property Item(ByVal Index As Short) As Button
-            Get
-                Return members(Index)
-            End Get
-        End Property
     End Class
 
     Public Class PictureBoxArray
-        Inherits BaseControlArray
+        Inherits BaseControlArray(Of PictureBox)
         Public Sub New(ByVal Container As System.ComponentModel.IContainer)
             MyBase.New(Container)
         End Sub
-        Default Public ReadOnly Property Item(ByVal Index As Short) As PictureBox
-            Get
-                Return members(Index)
-            End Get
-        End Property
     End Class
 
     ' The scroll bar arrays also pass on each member's Scroll event.
-    Public MustInherit Class ScrollBarArray
-        Inherits BaseControlArray
+    Public MustInherit Class ScrollBarArray(Of T As ScrollBar)
+        Inherits BaseControlArray(Of T)
         Public Event Scroll As ScrollEventHandler
         Public Sub New(ByVal Container As System.ComponentModel.IContainer)
             MyBase.New(Container)
         End Sub
-        Protected Overrides Sub HookMember(ByVal o As Control)
-            AddHandler CType(o, ScrollBar).Scroll, AddressOf OnMemberScroll
+        Protected Overrides Sub HookMember(ByVal o As T)
+            AddHandler o.Scroll, AddressOf OnMemberScroll
         End Sub
         Private Sub OnMemberScroll(ByVal sender As Object, ByVal e As ScrollEventArgs)
             RaiseEvent Scroll(sender, e)
@@ -95,27 +88,17 @@ Namespace Microsoft.VisualBasic.Compatibility.VB6
     End Class
 
     Public Class HScrollBarArray
-        Inherits ScrollBarArray
+        Inherits ScrollBarArray(Of HScrollBar)
         Public Sub New(ByVal Container As System.ComponentModel.IContainer)
             MyBase.New(Container)
         End Sub
-        Default Public ReadOnly Property Item(ByVal Index As Short) As HScrollBar
-            Get
-                Return members(Index)
-            End Get
-        End Property
     End Class
 
     Public Class VScrollBarArray
-        Inherits ScrollBarArray
+        Inherits ScrollBarArray(Of VScrollBar)
         Public Sub New(ByVal Container As System.ComponentModel.IContainer)
             MyBase.New(Container)
         End Sub
-        Default Public ReadOnly Property Item(ByVal Index As Short) As VScrollBar
-            Get
-                Return members(Index)
-            End Get
-        End Property
     End Class
 
     Public Module Support
