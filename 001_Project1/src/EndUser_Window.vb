@@ -488,6 +488,7 @@ Partial Public Class EndUser_Window
 
         'Get the seconds since the Driver's Timer was Reset.
         temp_d = SECONDS_SINCE_RESET(grabMeModuleNetNum)
+        Return Result
     End Function
 
     Function Print_iNet_Channels(ByVal maxNumberOffChannelsToPrint As Short) As Short

@@ -1041,7 +1041,7 @@ CleanUp:
 
 
             '     DISABLE CHANNELS STATE
-            eq = SetField_int32(digiChAddr(i).chAddrDLL, -7, 1, 1)
+            eq = SetField_int32(digiChAddr(i).chAddrDLL, -7, 1, 2)
             If (ErrorHere(CType(eq, Short), "SetField_int32(dispOnOff)")) Then Exit For
             eq = SetField_int64(digiChAddr(i).chAddrDLL, -16, 2, 0) 'eq=OK
             If (ErrorHere(CType(eq, Short), "SetField_int64(userAddr)")) Then Exit For

@@ -386,6 +386,8 @@ Module Interface_Utilities
         VBstring_strLen = VB_string.Length
         'Make sure the cString has room for a terminating null
         If (VBstring_strLen > max_str_length - 1) Then
+            cString_GCHandle.Free()
+            Marshal.FreeHGlobal(VBstring_Ptr)
             Throw New ArgumentException("cStr in Copy_VbStr_TO_cStr() needs to be longer")
         End If
         iNet_memcopy_32or64(VBstring_Pinned, cString_Pinned, VBstring_strLen + 1)
@@ -747,7 +749,7 @@ Get_iWp_LicenseState_Safe_err:
                 ' addresses have been rebuilt.
                 VbDataBuffers_CopyFromDLLDvrBuffers()
                 entryNum = DisableAllChannelsForDigitizing()
-                If ErrorHere(entryNum, "ctd2") Then Exit Sub
+                If ErrorHere(entryNum, "ctd2") Then FileClose(fileNum) : Exit Sub
             End If
         End If
         If (saveFlags And doDisplayBoxInfo) Then
@@ -1125,8 +1127,8 @@ ADC_board_was_found:
             gWeAreRunningOn_32_bitWindows = True
             gWeAreRunningOn_64_bitWindows = False
         Else
-            gWeAreRunningOn_32_bitWindows = True
-            gWeAreRunningOn_64_bitWindows = False
+            gWeAreRunningOn_32_bitWindows = False
+            gWeAreRunningOn_64_bitWindows = True
         End If
         errNum = Load_instruNet_Driver(reset_instruNet, driverIsInstalledOK, gNumNetworks)
         If errNum <> 0 Or (driverIsInstalledOK = 0) Then
@@ -1150,7 +1152,7 @@ err_exit_iNetErr_TO_OSErr:
         Exit Function
     End Function
     Function OSErr_TO_iNetError(ByVal osErr As Int32) As Int32
-        If Not CBool(ErrorToString()) Then
+        If Not CBool(Err.Number) Then
             OSErr_TO_iNetError = IIf(osErr = 0, CShort(0), CShort(1))
             Exit Function
         End If

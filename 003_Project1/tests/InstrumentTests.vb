@@ -221,6 +221,12 @@ Public Class InstrumentTests
     End Sub
 
     <Fact>
+    Public Sub OSErr_TO_iNetError_WithNoErrorPending_GivesZeroOrOne()
+        Assert.Equal(0, OSErr_TO_iNetError(0))
+        Assert.Equal(1, OSErr_TO_iNetError(-5))
+    End Sub
+
+    <Fact>
     Public Sub FFT_DataArray_PutsTheSineAtItsBinInHz()
         Dim arr As New DataArray
         ReDim arr.data(1023)

@@ -117,7 +117,7 @@ Partial Friend Class EndUser_Window
 		' 8.192.
 		powerOf2 = Int(Math.Log(gPtsPerScan_nextDigi) / Math.Log(2))
 		roundToPts = 2 ^ powerOf2 / 2
-		numAt1kHz = roundToPts / (gSampleRate_currentData / 2)
+		numAt1kHz = roundToPts / (gSampleRate_nextDigi / 2)
 		Call Add_NonDigitizeDisplay_To_OneBox(1, 1, roundToPts, gPtsPerScan_nextDigi, numAt1kHz, "fft", gEndUser_GRAPHICS)
 		'
 		Add_One_DisplayBox_To_Window(_Box_2, hPos_scroll(2), vPos_scroll(2), DefInstance, "XY Display", 1, gEndUser_GRAPHICS)
@@ -309,7 +309,7 @@ Partial Friend Class EndUser_Window
 				WriteLine(fileNum, chNum, "gAnalysis_Min_PtNum", gAnalysis_Min_PtNum(chNum))
 				WriteLine(fileNum, chNum, "gAnalysis_Max_PtNum", gAnalysis_Max_PtNum(chNum))
 			Next
-			If result <> 0 Then Exit Sub
+			If result <> 0 Then FileClose(fileNum) : Exit Sub
 			WriteLine(fileNum, 0, "EndUser_End", 0)
 		Else
 			Do
