@@ -300,9 +300,7 @@ Module Interface_Utilities
         iNet_VB_GetFieldcStr = iNet_VB_cString(chAddr.netNum, chAddr.deviceNum, chAddr.moduleNum, chAddr.chanNum, settingGroupNumOrType, fieldNum, 1, arg_VB_string)
     End Function
     Public Function iNet_VB_SetFieldcStr(ByRef chAddr As chAddr, ByVal settingGroupNumOrType As Short, ByVal fieldNum As Short, ByRef arg_VB_string As String) As Short
-        Dim intention As Short
-        intention = 2 'We always want to write in this macro
-        iNet_VB_SetFieldcStr = iNet_VB_cString(chAddr.netNum, chAddr.deviceNum, chAddr.moduleNum, chAddr.chanNum, settingGroupNumOrType, fieldNum, intention, arg_VB_string)
+        iNet_VB_SetFieldcStr = iNet_VB_cString(chAddr.netNum, chAddr.deviceNum, chAddr.moduleNum, chAddr.chanNum, settingGroupNumOrType, fieldNum, 2, arg_VB_string) 'We always want to write in this macro
     End Function
 
     ''' <summary>
@@ -313,7 +311,7 @@ Module Interface_Utilities
         Dim int16_address As Int64
         Dim int16_address_Handle As GCHandle
         int16_address = VbInt16Array_to_Address(src_int16, int16_address_Handle)
-        Set_instruNet_Network_State_VB = Set_instruNet_Network_State(int16_address, CInt(numValidBytes))
+        Set_instruNet_Network_State_VB = Set_instruNet_Network_State(int16_address, numValidBytes)
         ' After Free the array may move again, so the address passed to the driver is valid only
         ' until this line.
         int16_address_Handle.Free()
@@ -549,14 +547,14 @@ Get_iWp_LicenseState_Safe_err:
         ' Any nonzero section flag therefore enables its section, and (Not saveFlags) turns 0 into
         ' -1 for the load-only step at the end.
         Dim saveFlags As Short : saveFlags = CShort(saveOrLoad = iSave)
-        Dim entryNum, jS, bS, dS As Short
-        Dim fS, fileNum, vi, vsmysize, vDM, vLM As Integer
+        Dim errNum, fileIOError, bS, dS As Short
+        Dim fileNum, numBoxesInFile, numDispInFile As Integer
         Dim theCountLines As Long
-        Dim variableName, variableContent, s2 As String
+        Dim variableName, folderPath, valueStr As String
         Dim variableContent_asDouble As Double
-        jS = 0
+        fileIOError = 0
         On Error GoTo SaveOrLoad_DataAndState_err
-        entryNum = 0
+        errNum = 0
         theCountLines = 0
         If (saveFlags) Then
             ' VB arrays are copied into the driver buffers first, so the saved state holds the
@@ -564,30 +562,26 @@ Get_iWp_LicenseState_Safe_err:
             Digitize_Utilities.VbDataBuffers_CopyToDLLDvrBuffers() 'Always turn VB arrays into DLL arrays before saving
             SetFieldValue_iNet(0, 0, 1, 3, -19, 5, 4)
             'Turn off the screen drawing as we change stuff.
-            entryNum = PRESS_iNet_BUTTON(4)
-            If ErrorHere(entryNum, "ss21") Then Exit Sub
-            entryNum = DisableAllChannelsForDigitizing() 'disable AI channels, AO channels, counter channels
-            If ErrorHere(entryNum, "ss22") Then Exit Sub
+            errNum = PRESS_iNet_BUTTON(4)
+            If ErrorHere(errNum, "ss21") Then Exit Sub
+            errNum = DisableAllChannelsForDigitizing() 'disable AI channels, AO channels, counter channels
+            If ErrorHere(errNum, "ss22") Then Exit Sub
         Else
-            entryNum = PRESS_iNet_BUTTON(3)
-            If ErrorHere(entryNum, "ss23") Then Exit Sub
+            errNum = PRESS_iNet_BUTTON(3)
+            If ErrorHere(errNum, "ss23") Then Exit Sub
         End If
         '
-        iNet_VB_cString(0, 0, 1, 3, -19, 1, 1, variableContent)
+        iNet_VB_cString(0, 0, 1, 3, -19, 1, 1, folderPath)
         fileNum = FreeFile()
         If (saveFlags) Then
-            Dim fileNum32 As Int32
-            fileNum32 = fileNum
             ' Output mode replaces any existing Internal.iNt.
-            FileOpen(fileNum32, variableContent & "\Internal.iNt", OpenMode.Output)
+            FileOpen(fileNum, folderPath & "\Internal.iNt", OpenMode.Output)
         Else
-            Dim fileNum32 As Int32
-            fileNum32 = fileNum
             ' A missing file raises an error here, which jumps to the trap before
             ' closeFileAtTheEnd is set, so no close is attempted.
-            FileOpen(fileNum32, variableContent & "\Internal.iNt", OpenMode.Input)
+            FileOpen(fileNum, folderPath & "\Internal.iNt", OpenMode.Input)
         End If
-        If (jS) Then
+        If (fileIOError) Then
             GoTo SaveOrLoad_DataAndState_err
         End If
         ' This is set only after the file opened, so the error trap closes the file only when it
@@ -614,21 +608,20 @@ Get_iWp_LicenseState_Safe_err:
                     ' Reads name and value pairs until the TimingParams_End record or end of file.
                     ' Unknown names are only counted.
                     Input(fileNum, variableName)
-                    Input(fileNum, s2)
-                    If (StrComp(s2, "#TRUE#", CompareMethod.Binary) = 0) Then
+                    Input(fileNum, valueStr)
+                    If (StrComp(valueStr, "#TRUE#", CompareMethod.Binary) = 0) Then
                         ' CDbl(True) is -1 and CDbl(False) is 0. Any other text goes through Val,
                         ' which reads a leading number and returns 0 for none; for example,
                         ' Val("12.5x") is 12.5.
                         variableContent_asDouble = CDbl(True)
                     Else
-                        If (StrComp(s2, "#FALSE#", CompareMethod.Binary) = 0) Then
+                        If (StrComp(valueStr, "#FALSE#", CompareMethod.Binary) = 0) Then
                             variableContent_asDouble = CDbl(False)
                         Else
-                            variableContent_asDouble = CDbl(Val(s2))
+                            variableContent_asDouble = Val(valueStr)
                         End If
                     End If
                     If (StrComp(variableName, "TimingParams_Start", CompareMethod.Binary) = 0) Then
-                        variableContent_asDouble = variableContent_asDouble * 1
                     ElseIf (StrComp(variableName, "TimingParams_End", CompareMethod.Binary) = 0) Then
                         Exit Do
                     ElseIf (StrComp(variableName, "gNumScans", CompareMethod.Binary) = 0) Then
@@ -675,7 +668,7 @@ Get_iWp_LicenseState_Safe_err:
                 WriteLine(fileNum, dS, "massageType", gDigiChan(dS).massageType)
                 WriteLine(fileNum, dS, "runD", gDigiChan(dS).runEndUser_SegmentProcessor)
             Next dS
-            If (jS) Then
+            If (fileIOError) Then
                 GoTo SaveOrLoad_DataAndState_err
             End If
             WriteLine(fileNum, 0, "DigitizeData_End", 0)
@@ -702,37 +695,35 @@ Get_iWp_LicenseState_Safe_err:
                         If StrComp(variableName, "DigitizeData_End", CompareMethod.Binary) = 0 Then Exit Do
                         theCountLines = theCountLines + 1
                     Else
-                        bS = dS
                         If StrComp(variableName, "DigitizeData_End", CompareMethod.Binary) = 0 Then Exit Do
                         If StrComp(variableName, "DigitizeData_Start", CompareMethod.Binary) = 0 Then
                             'Got the number of system channels.
-                            variableContent_asDouble = variableContent_asDouble * 1
                         ElseIf StrComp(variableName, "netNum", CompareMethod.Binary) = 0 Then
                             ' CByte raises an overflow error for a stored value above 255 or below
                             ' 0, and that error goes to the trap, ending the load.
-                            gDigiChan(bS).netNum = CByte(variableContent_asDouble)
+                            gDigiChan(dS).netNum = CByte(variableContent_asDouble)
                         ElseIf StrComp(variableName, "deviceNum", CompareMethod.Binary) = 0 Then
-                            gDigiChan(bS).deviceNum = CByte(variableContent_asDouble)
+                            gDigiChan(dS).deviceNum = CByte(variableContent_asDouble)
                         ElseIf StrComp(variableName, "moduleNum", CompareMethod.Binary) = 0 Then
-                            gDigiChan(bS).moduleNum = CByte(variableContent_asDouble)
+                            gDigiChan(dS).moduleNum = CByte(variableContent_asDouble)
                         ElseIf StrComp(variableName, "chanNum", CompareMethod.Binary) = 0 Then
-                            gDigiChan(bS).chanNum = CByte(variableContent_asDouble)
+                            gDigiChan(dS).chanNum = CByte(variableContent_asDouble)
                         ElseIf StrComp(variableName, "bNum", CompareMethod.Binary) = 0 Then
-                            gDigiChan(bS).bNum = CShort(variableContent_asDouble)
+                            gDigiChan(dS).bNum = CShort(variableContent_asDouble)
                         ElseIf StrComp(variableName, "dNum", CompareMethod.Binary) = 0 Then
-                            gDigiChan(bS).dNum = CShort(variableContent_asDouble)
+                            gDigiChan(dS).dNum = CShort(variableContent_asDouble)
                         ElseIf StrComp(variableName, "numValidPts", CompareMethod.Binary) = 0 Then
-                            gDigiChan(bS).dataArrayY.numValidPts = CLng(variableContent_asDouble)
+                            gDigiChan(dS).dataArrayY.numValidPts = CLng(variableContent_asDouble)
                         ElseIf StrComp(variableName, "numBufferPts", CompareMethod.Binary) = 0 Then
-                            gDigiChan(bS).dataArrayY.numBufferPts = CLng(variableContent_asDouble)
+                            gDigiChan(dS).dataArrayY.numBufferPts = CLng(variableContent_asDouble)
                         ElseIf StrComp(variableName, "ptsPerXunit", CompareMethod.Binary) = 0 Then
-                            gDigiChan(bS).dataArrayY.ptsPerXunit = variableContent_asDouble
+                            gDigiChan(dS).dataArrayY.ptsPerXunit = variableContent_asDouble
                         ElseIf StrComp(variableName, "firstPt_Xunits", CompareMethod.Binary) = 0 Then
-                            gDigiChan(bS).dataArrayY.firstPt_Xunits = variableContent_asDouble
+                            gDigiChan(dS).dataArrayY.firstPt_Xunits = variableContent_asDouble
                         ElseIf StrComp(variableName, "massageType", CompareMethod.Binary) = 0 Then
-                            gDigiChan(bS).massageType = CShort(variableContent_asDouble)
+                            gDigiChan(dS).massageType = CShort(variableContent_asDouble)
                         ElseIf StrComp(variableName, "runD", CompareMethod.Binary) = 0 Then
-                            gDigiChan(bS).runEndUser_SegmentProcessor = CShort(variableContent_asDouble)
+                            gDigiChan(dS).runEndUser_SegmentProcessor = CShort(variableContent_asDouble)
                         Else
                             theCountLines = theCountLines + 1
                         End If
@@ -742,25 +733,23 @@ Get_iWp_LicenseState_Safe_err:
                 ' rebuilt from the four loaded numbers. This must run before the buffers are
                 ' copied back on the next line.
                 For dS = 0 To gNumDigiCh - 1
-                    vi = dS
-                    LoadChannelAddress(gDigiChan(dS).chAddrDLL, gDigiChan(vi).netNum, gDigiChan(vi).deviceNum, gDigiChan(vi).moduleNum, gDigiChan(vi).chanNum)
+                    LoadChannelAddress(gDigiChan(dS).chAddrDLL, gDigiChan(dS).netNum, gDigiChan(dS).deviceNum, gDigiChan(dS).moduleNum, gDigiChan(dS).chanNum)
                 Next dS
                 ' Data is copied from the driver buffers into the VB arrays only after all channel
                 ' addresses have been rebuilt.
                 VbDataBuffers_CopyFromDLLDvrBuffers()
-                entryNum = DisableAllChannelsForDigitizing()
-                If ErrorHere(entryNum, "ctd2") Then FileClose(fileNum) : Exit Sub
+                errNum = DisableAllChannelsForDigitizing()
+                If ErrorHere(errNum, "ctd2") Then FileClose(fileNum) : Exit Sub
             End If
         End If
         If (saveFlags And doDisplayBoxInfo) Then
             WriteLine(fileNum, 0, "DisplayBox_Start", gNumBoxes)
             For bS = 0 To gNumBoxes - 1
-                vi = bS
-                WriteLine(fileNum, bS, "numDisp", gBox(vi).numDisp)
-                WriteLine(fileNum, bS, "hPos_scroll_lastValue", gBox(vi).hPos_scroll_lastValue)
-                WriteLine(fileNum, bS, "vPos_scroll_lastValue", gBox(vi).vPos_scroll_lastValue)
-                WriteLine(fileNum, bS, "autoAddPolicy", gBox(vi).autoAddPolicy)
-                If (jS) Then
+                WriteLine(fileNum, bS, "numDisp", gBox(bS).numDisp)
+                WriteLine(fileNum, bS, "hPos_scroll_lastValue", gBox(bS).hPos_scroll_lastValue)
+                WriteLine(fileNum, bS, "vPos_scroll_lastValue", gBox(bS).vPos_scroll_lastValue)
+                WriteLine(fileNum, bS, "autoAddPolicy", gBox(bS).autoAddPolicy)
+                If (fileIOError) Then
                     GoTo SaveOrLoad_DataAndState_err
                 End If
             Next bS
@@ -781,20 +770,19 @@ Get_iWp_LicenseState_Safe_err:
                         ' out-of-range record is.
                         If (StrComp(variableName, "DisplayBox_Start", CompareMethod.Binary)) Then theCountLines = theCountLines + 1
                     Else
-                        vi = bS
                         If StrComp(variableName, "DisplayBox_Start", CompareMethod.Binary) = 0 Then
                             'Got the number of boxes.
-                            vDM = CInt(variableContent_asDouble)
+                            numBoxesInFile = CInt(variableContent_asDouble)
                         ElseIf StrComp(variableName, "DisplayBox_End", CompareMethod.Binary) = 0 Then
                             Exit Do
                         ElseIf StrComp(variableName, "numDisp", CompareMethod.Binary) = 0 Then
-                            vLM = CInt(variableContent_asDouble)
+                            numDispInFile = CInt(variableContent_asDouble)
                         ElseIf StrComp(variableName, "hPos_scroll_lastValue", CompareMethod.Binary) = 0 Then
-                            gBox(vi).hPos_scroll_lastValue = CShort(variableContent_asDouble)
+                            gBox(bS).hPos_scroll_lastValue = CShort(variableContent_asDouble)
                         ElseIf StrComp(variableName, "vPos_scroll_lastValue", CompareMethod.Binary) = 0 Then
-                            gBox(vi).vPos_scroll_lastValue = CShort(variableContent_asDouble)
+                            gBox(bS).vPos_scroll_lastValue = CShort(variableContent_asDouble)
                         ElseIf StrComp(variableName, "autoAddPolicy", CompareMethod.Binary) = 0 Then
-                            gBox(vi).autoAddPolicy = CShort(variableContent_asDouble)
+                            gBox(bS).autoAddPolicy = CShort(variableContent_asDouble)
                         Else
                             theCountLines = theCountLines + 1
                         End If
@@ -807,17 +795,15 @@ Get_iWp_LicenseState_Safe_err:
             WriteLine(fileNum, 0, 0, "DisplayInfo_Start", 0)
             For bS = 0 To gNumBoxes - 1
                 For dS = 0 To gBox(bS).numDisp - 1
-                    vsmysize = bS
-                    vi = dS
-                    WriteLine(fileNum, bS, dS, "left", gBox(vsmysize).disp(vi).dispLeft_xEU)
-                    WriteLine(fileNum, bS, dS, "right", gBox(vsmysize).disp(vi).dispRight_xEU)
-                    WriteLine(fileNum, bS, dS, "top", gBox(vsmysize).disp(vi).dispTop_yEu)
-                    WriteLine(fileNum, bS, dS, "bot", gBox(vsmysize).disp(vi).dispBot_yEu)
-                    WriteLine(fileNum, bS, dS, "showGrid", gBox(vsmysize).disp(vi).showGrid)
-                    WriteLine(fileNum, bS, dS, "cNum", gBox(vsmysize).disp(vi).cNum)
-                    WriteLine(fileNum, bS, dS, "displayType", gBox(vsmysize).disp(vi).displayType)
+                    WriteLine(fileNum, bS, dS, "left", gBox(bS).disp(dS).dispLeft_xEU)
+                    WriteLine(fileNum, bS, dS, "right", gBox(bS).disp(dS).dispRight_xEU)
+                    WriteLine(fileNum, bS, dS, "top", gBox(bS).disp(dS).dispTop_yEu)
+                    WriteLine(fileNum, bS, dS, "bot", gBox(bS).disp(dS).dispBot_yEu)
+                    WriteLine(fileNum, bS, dS, "showGrid", gBox(bS).disp(dS).showGrid)
+                    WriteLine(fileNum, bS, dS, "cNum", gBox(bS).disp(dS).cNum)
+                    WriteLine(fileNum, bS, dS, "displayType", gBox(bS).disp(dS).displayType)
                 Next dS
-                If (jS) Then
+                If (fileIOError) Then
                     GoTo SaveOrLoad_DataAndState_err
                 End If
             Next bS
@@ -840,30 +826,26 @@ Get_iWp_LicenseState_Safe_err:
                         ' still has too few displays afterwards, the program ends, because the
                         ' writes below would go outside disp().
                         If (dS >= gBox(bS).numDisp) Then
-                            fS = dS
-                            Add_DigitizeChannels_To_OneBox(bS, CShort(fS), CShort(fS), 1, g_form)
+                            Add_DigitizeChannels_To_OneBox(bS, dS, dS, 1, g_form)
                             If (dS >= gBox(bS).numDisp) Then EndProgram_iNet("AddDisp Err")
                         End If
-                        vsmysize = bS
-                        vi = dS
                         If StrComp(variableName, "DisplayInfo_Start", CompareMethod.Binary) = 0 Then
-                            variableContent_asDouble = variableContent_asDouble * 1
                         ElseIf StrComp(variableName, "DisplayInfo_End", CompareMethod.Binary) = 0 Then
                             Exit Do
                         ElseIf StrComp(variableName, "left", CompareMethod.Binary) = 0 Then
-                            gBox(vsmysize).disp(vi).dispLeft_xEU = variableContent_asDouble
+                            gBox(bS).disp(dS).dispLeft_xEU = variableContent_asDouble
                         ElseIf StrComp(variableName, "right", CompareMethod.Binary) = 0 Then
-                            gBox(vsmysize).disp(vi).dispRight_xEU = variableContent_asDouble
+                            gBox(bS).disp(dS).dispRight_xEU = variableContent_asDouble
                         ElseIf StrComp(variableName, "top", CompareMethod.Binary) = 0 Then
-                            gBox(vsmysize).disp(vi).dispTop_yEu = variableContent_asDouble
+                            gBox(bS).disp(dS).dispTop_yEu = variableContent_asDouble
                         ElseIf StrComp(variableName, "bot", CompareMethod.Binary) = 0 Then
-                            gBox(vsmysize).disp(vi).dispBot_yEu = variableContent_asDouble
+                            gBox(bS).disp(dS).dispBot_yEu = variableContent_asDouble
                         ElseIf StrComp(variableName, "showGrid", CompareMethod.Binary) = 0 Then
-                            gBox(vsmysize).disp(vi).showGrid = CShort(variableContent_asDouble)
+                            gBox(bS).disp(dS).showGrid = CShort(variableContent_asDouble)
                         ElseIf StrComp(variableName, "cNum", CompareMethod.Binary) = 0 Then
-                            gBox(vsmysize).disp(vi).cNum = CShort(variableContent_asDouble)
+                            gBox(bS).disp(dS).cNum = CShort(variableContent_asDouble)
                         ElseIf StrComp(variableName, "displayType", CompareMethod.Binary) = 0 Then
-                            gBox(vsmysize).disp(vi).displayType = CShort(variableContent_asDouble)
+                            gBox(bS).disp(dS).displayType = CShort(variableContent_asDouble)
                         Else
                             theCountLines = theCountLines + 1
                         End If
@@ -875,11 +857,11 @@ Get_iWp_LicenseState_Safe_err:
         ' closeFileAtTheEnd is cleared so the trap does not close it a second time.
         If (closeFileAtTheEnd) Then FileClose(fileNum) 'close the (possibly open) File
         closeFileAtTheEnd = False 'don't re-close the file in the error trap
-        If (jS) Then
+        If (fileIOError) Then
             GoTo SaveOrLoad_DataAndState_err
         End If
         ' The end-user routine gets the same folder string that was used for Internal.iNt.
-        If saveLoadEndUserData Then gEndUser_CLASS.EndUser_SaveLoadResults(variableContent, saveOrLoad)
+        If saveLoadEndUserData Then gEndUser_CLASS.EndUser_SaveLoadResults(folderPath, saveOrLoad)
         'Reset all of the buttons
         If (Not saveFlags) And doDisplayInfo Then
             Reset_Controls_AllBoxes(44, g_form)
@@ -893,7 +875,7 @@ Get_iWp_LicenseState_Safe_err:
         Exit Sub
         'Error Trap and shutdown
 SaveOrLoad_DataAndState_err:
-        If (jS = 0) Then
+        If (fileIOError = 0) Then
             MsgBox(Err.Description)
         Else
             MsgBox("We hit an error during file I/O.")
@@ -1024,12 +1006,12 @@ SaveOrLoad_DataAndState_err:
         '-------------------------------------------------------------------------------
         'Description     : initialization of the instruNet system.
         '-------------------------------------------------------------------------------
-        Dim errorNum_unused As Short
+        Dim onTargetVersion_unused As Short
         Initialize_instruNet_interface() 'We want to initialize the iNET library even if the end-user never calls it
         ' Any error from the version call lands on the fallback below instead of stopping the
         ' program.
         On Error GoTo Initialize_instruNet_Software_err
-        Get_iNet32_DLL_File_Version_And_Holler_If_Version_Is_Not_Good(0, 0, 0, g_iNet32DLL_Version_A, g_iNet32DLL_Version_B, g_iNet32DLL_Version_C, g_iNet32DLL_Version_D, errorNum_unused)
+        Get_iNet32_DLL_File_Version_And_Holler_If_Version_Is_Not_Good(0, 0, 0, g_iNet32DLL_Version_A, g_iNet32DLL_Version_B, g_iNet32DLL_Version_C, g_iNet32DLL_Version_D, onTargetVersion_unused)
         GoTo Initialize_instruNet_Software_err_exit
 Initialize_instruNet_Software_err:
         ' The fallback major number is below 3, so the check below ends the program whenever the
@@ -1039,7 +1021,7 @@ Initialize_instruNet_Software_err:
         g_iNet32DLL_Version_C = 6
         g_iNet32DLL_Version_D = 66
 Initialize_instruNet_Software_err_exit:
-        g_iNet32DLL_Version_string = CShort(g_iNet32DLL_Version_A) & "." & CShort(g_iNet32DLL_Version_B) & "." & CShort(g_iNet32DLL_Version_C) & "." & CShort(g_iNet32DLL_Version_D)
+        g_iNet32DLL_Version_string = g_iNet32DLL_Version_A & "." & g_iNet32DLL_Version_B & "." & g_iNet32DLL_Version_C & "." & g_iNet32DLL_Version_D
         ' Only the major number is compared, so any 3.x or later passes.
         g_weAreRunningOn_target_iNet32DLL_version_OrLater = (g_iNet32DLL_Version_A >= 3)
         On Error GoTo 0
@@ -1119,10 +1101,8 @@ ADC_board_was_found:
     'call this in main VB program before windows open
     Sub Load_instruNet_Driver_VB()
         Dim driverIsInstalledOK As Short : driverIsInstalledOK = 1
-        Dim errP As Integer : errP = 0
         Dim errNum As Short
         Dim reset_instruNet As Short : reset_instruNet = 1
-        Dim retValue As Short : retValue = 0
         If (IntPtr.Size = 4) Then
             gWeAreRunningOn_32_bitWindows = True
             gWeAreRunningOn_64_bitWindows = False
