@@ -170,8 +170,8 @@ Module Digitize_Utilities
         Dim i _
             , er _
             As Integer
-        Dim zero As Short
-        Dim startPt2pull As Integer
+        Dim channelIsShown As Short
+        Dim fftErr As Integer
         Dim ll As Int64
 
         Dim ThisIsTheLastSegment As Boolean = False
@@ -260,17 +260,17 @@ Module Digitize_Utilities
 
                 bNum = gDigiChan(cNum).bNum
                 dNum = gDigiChan(cNum).dNum
-                ' CShort of a Boolean gives -1 for True and 0 for False. So zero is -1 only when
-                ' the channel has both a box and a display; an index of -1 means it is not
+                ' CShort of a Boolean gives -1 for True and 0 for False. So channelIsShown is -1 only
+                ' when the channel has both a box and a display; an index of -1 means it is not
                 ' attached.
-                zero = CShort(((bNum >= 0) And (dNum >= 0)))
+                channelIsShown = CShort(((bNum >= 0) And (dNum >= 0)))
 
                 'process data 
                 If (gTheNextDataAccessWillPullToTheEndOfAScan <> 0) And (gDigiChan(cNum).massageType = jFFTMassage) Then
                     ' FFT order is floor(log2(points)). A 1000-point scan gives 9, so the
                     ' transform uses 2^9 = 512 points.
                     i = CInt(Int(Math.Log(CDbl(gSegmentEnd_ptNum + 1)) / Math.Log(2)))
-                    FFT_DataArray(gDigiChan(cNum).dataArrayY, CShort(i), startPt2pull, gSampleRate_currentData)
+                    FFT_DataArray(gDigiChan(cNum).dataArrayY, CShort(i), fftErr, gSampleRate_currentData)
                 End If
 
                 'setup for post acquition segment processing, and doing plotting for segments insteams of scans 
@@ -278,7 +278,7 @@ Module Digitize_Utilities
                     gEndUser_CLASS.EndUser_SegmentProcessor(CShort(cNum), gSegmentStart_ptNum, gSegmentEnd_ptNum, ll)
                 End If
 
-                If (-1 = zero) Then
+                If (-1 = channelIsShown) Then
                     If (gBox(bNum).disp(dNum).clrBeforePlot <> 0) Then
                         Plot_Clear_OneDisp(CShort(bNum), CShort(dNum), gEndUser_GRAPHICS)
                         Grid_Draw_OneDisp(CShort(bNum), CShort(dNum), gBox(bNum), gBox(bNum).disp(dNum), gEndUser_GRAPHICS)
@@ -293,7 +293,7 @@ Module Digitize_Utilities
                 End If
 
 
-                If zero Then
+                If channelIsShown Then
                     ' FFT output replaces the whole array, so FFT channels are plotted only at
                     ' scan end and never per segment.
                     If gProcessSegmentsInsteadOfScans And (gDigiChan(cNum).massageType <> jFFTMassage) Then
@@ -359,7 +359,7 @@ ExitHere:
         ' When set, the digitize list is rebuilt from channels enabled in the instruNet window,
         ' and boxes that allow auto-add get those channels.
         If (gCopyChannelsFromNetworkPage) Then 'if false digitized channels on page will be what we saved before
-            DigitizeList_CopyFromDriverDLL(CShort(1), CShort(gRun_EndUser_SegmentProcessor))
+            DigitizeList_CopyFromDriverDLL(jNoMassage, CShort(gRun_EndUser_SegmentProcessor))
             For boxNum = 0 To (gNumBoxes - 1) 'first event is to add channels to BOX and DISP objs w/o channels
                 If gBox(boxNum).autoAddPolicy <> 1 Then
                     AutoAddChannelsToThisDisplayBox(CShort(boxNum), gEndUser_GRAPHICS)
@@ -444,11 +444,11 @@ ExitHere:
                                                     , ByVal massageType_arg As Short _
                                                     , ByVal runEndUser_SegmentProcessor As Short _
                                                     ) As Short
-        Dim eb As Short, ed As Short, ee As Short, ef As Short
+        Dim netNum As Short, devNum As Short, modNum As Short, chanNum As Short
         'This routine is is not used as much as the routine below this one
-        GetChannelAddress(chAddrDLL, eb, ed, ee, ef)
+        GetChannelAddress(chAddrDLL, netNum, devNum, modNum, chanNum)
         Return DigitizeList_AddOneItem _
-            (eb, ed, ee, ef _
+            (netNum, devNum, modNum, chanNum _
             , massageType_arg _
             , runEndUser_SegmentProcessor _
             )
@@ -462,9 +462,9 @@ ExitHere:
                                             , ByVal runEndUser_SegmentProcessor As Short _
                                             ) As Short
         Dim errNum As Short
-        Dim EndUser As Short
+        Dim notifyErr As Short
         Dim newEntry As Short
-        EndUser = 0
+        notifyErr = 0
 
         newEntry = gNumDigiCh
         gNumDigiCh = CShort(gNumDigiCh + 1)
@@ -489,7 +489,7 @@ ExitHere:
         ' LoadChannelAddress returns 0 when the channel cannot be found. This function then
         ' returns 0; -1, the VB True value, means success.
         If (0 = errNum) Then
-            EndUser = NotifyWeCannotLocateThisChannel(gDigiChan(newEntry).chAddrDLL)
+            notifyErr = NotifyWeCannotLocateThisChannel(gDigiChan(newEntry).chAddrDLL)
             Return 0 'error
         End If
         Return -1
@@ -587,11 +587,10 @@ ExitHere:
     ' Based on the state of the gStartStopButton, we either Start or Stop.
     '+++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++  
     Public Sub METHOD_StartStopButton_Click()
-        Dim na As Integer
         If (gCurrentlyDigitizing) Then
-            na = DigitizeProcess_Stop()
+            DigitizeProcess_Stop()
         Else
-            na = DigitizeProcess_Start()
+            DigitizeProcess_Start()
         End If
     End Sub
 
@@ -616,19 +615,17 @@ ExitHere:
                     , ByRef digiChAddr() As chAddr _
                     ) As Short
 
-        Dim i As Integer
         Dim c As Long
         Dim cNum As Short
         Dim netNum As Short
         Dim devNum As Short
         Dim modNum As Short
         Dim chanNum As Short
-        Dim zero As Short
+        Dim channelExists As Short
         Dim allData As Double
         'error handling and digitze variables
-        Dim per As Short
+        Dim trigChanFound As Short
         Dim masterOn As Short
-        Dim movingAverageOn As Short
         Dim enableTrigger As Short
         Dim netNum2 As Short
         Dim devNum2 As Short
@@ -641,16 +638,16 @@ ExitHere:
         Dim first_pt As Long
         Dim last_pt As Long
         Dim ptsTransferred As Long
-        Dim TIME_THIS_DATA_ACCESS_STARTED As Long
-        Dim FIRSTPT_2PULL As Long
+        Dim bufferStart_64bit_address As Long
+        Dim pointToPullindex_base1 As Long
         Dim firstScanNumToPull_base1 As Long
-        Dim bstatus As Short
-        Dim status As Short
+        Dim pullsToTheEndOfAScan As Short
+        Dim controllerIsFinished As Short
         Dim scanNumberInProcessBffr_base1 As Long
         Dim scanNumberInAcquistionBffr_base1 As Long
         Dim firstScanPulled_base1 As Short
-        Dim pt2pull_bLock As Short 'weather to process entire digitize buffer of segments within scans
-        Dim pt2pull_eLock As Short 'set by the driver when the last block has been posted
+        Dim workWithTheDriverRamBuffer As Short
+        Dim theNextDataAccIsTheLast As Short 'set by the driver when the last block has been posted
         Dim i16 As Short
 
         Digitize_iNet_Data = 0
@@ -669,79 +666,76 @@ ExitHere:
             'verify that all of the channels that we want to digitize still exist. We could use the Try/Catch() method.
             'determine if channel exists
             GetChannelAddress(digiChAddr(cNum).chAddrDLL, netNum, devNum, modNum, chanNum)
-            zero = THIS_CHANNEL_EXISTS(CByte(netNum), CByte(devNum), CByte(modNum), CByte(chanNum))
-            If (zero = 0) Then
+            channelExists = THIS_CHANNEL_EXISTS(CByte(netNum), CByte(devNum), CByte(modNum), CByte(chanNum))
+            If (channelExists = 0) Then
                 i16 = NotifyWeCannotLocateThisChannel(digiChAddr(cNum).chAddrDLL)
                 ' Returns 0 without CleanUp; no buffer has been pinned yet at this point.
                 Exit Function
             End If
         Next
         For cNum = 0 To (numDigiCh - 1)
-            i = cNum
-            ReDim Preserve gDigiChan(i).dataArrayY.data(CInt((ptsPerScan + 2)))
+            ReDim Preserve gDigiChan(cNum).dataArrayY.data(CInt((ptsPerScan + 2)))
         Next
 
         ' Buffers must be attached before the timing parameters are set.
         i16 = VbDataBuffers_AttachToDLLUserBuffers(numDigiCh, digiChAddr, CInt(ptsPerScan))
-        If (ErrorHere(CType(i16, Short), "Digitize_iNet_Data()")) Then GoTo CleanUp
+        If (ErrorHere(i16, "Digitize_iNet_Data()")) Then GoTo CleanUp
 
-        masterOn = CShort(1)
-        movingAverageOn = CShort(1)
         i16 = Set_iNet_TIMING_Parameters_32or64(ptsPerSecPerChan, ptsPerScan, numScans, stripChartRecorder, _
-                                     CType(2, Short), masterOn, movingAverageOn)
+                                     2, 1, 1)
 
-        If (ErrorHere(CType(i16, Short), "Set_iNet_TIMING_Parameters_32or64()")) Then GoTo CleanUp
-        enableTrigger = CShort(0)
+        If (ErrorHere(i16, "Set_iNet_TIMING_Parameters_32or64()")) Then GoTo CleanUp
+        enableTrigger = 0
         If (enableTrigger) Then
             'This little block sets a trigger in place. In this case we are checking for a rising edge trigger
-            netNum2 = CShort(1)
-            devNum2 = CShort(1)
-            modNum2 = CShort(1)
-            chanNum2 = CShort(1)
-            per = LoadChannelAddress_VB(tChan, netNum2, devNum2, modNum2, chanNum2) 'set tChan to be trigger channel
-            mV_trigger = CDbl(0) 'setup trigger to initiate digitizing when this channel crosses zero volts on a rising edge
-            i16 = Set_iNet_TRIGGER_Parameters(CType(1, Short), CSng(mV_trigger) _
-                                  , CType(1, Short), CSng(0), tChan.chAddrDLL)
-            If (ErrorHere(CType(i16, Short), "Set_iNet_TRIGGER_Parameters()")) Then GoTo CleanUp
+            netNum2 = 1
+            devNum2 = 1
+            modNum2 = 1
+            chanNum2 = 1
+            trigChanFound = LoadChannelAddress_VB(tChan, netNum2, devNum2, modNum2, chanNum2) 'set tChan to be trigger channel
+            mV_trigger = 0 'setup trigger to initiate digitizing when this channel crosses zero volts on a rising edge
+            i16 = Set_iNet_TRIGGER_Parameters(1, CSng(mV_trigger) _
+                                  , 1, 0, tChan.chAddrDLL)
+            If (ErrorHere(i16, "Set_iNet_TRIGGER_Parameters()")) Then GoTo CleanUp
         End If
 
 
         bShowExceptionInfo = SHOW_MESSAGE_DIALOG_UPON_ERROR() 'global to display erro messages
         i16 = PRESS_iNet_BUTTON(1)
-        If (ErrorHere(CType(i16, Short), "StartDigitizeCommand")) Then GoTo CleanUp
+        If (ErrorHere(i16, "StartDigitizeCommand")) Then GoTo CleanUp
 
         firstScanPulled_base1 = 1
 
-        pt2pull_eLock = 0
-        ' The loop runs until the driver reports the last block through pt2pull_eLock. A driver
-        ' error leaves the loop and still reaches CleanUp.
+        theNextDataAccIsTheLast = 0
+        ' The loop runs until the driver reports the last block through theNextDataAccIsTheLast. A
+        ' driver error leaves the loop and still reaches CleanUp.
         Do
             'keep calling service routine until the last block is posted.
             i16 = Service_All_iNet_Digitize_Buffers_32or64(1 _
-                                     , pt2pull_eLock _
-                                     , bstatus _
-                                     , status _
+                                     , theNextDataAccIsTheLast _
+                                     , pullsToTheEndOfAScan _
+                                     , controllerIsFinished _
                                      , scanNumberInProcessBffr_base1 _
                                      , scanNumberInAcquistionBffr_base1)
-            If (ErrorHere(CType(i16, Short), "ServiceDigitizeBuffers()")) Then Exit Do 'break out of Do/While Statement
+            If (ErrorHere(i16, "ServiceDigitizeBuffers()")) Then Exit Do 'break out of Do/While Statement
             ptsTransferred = 0
             ' In one-scan-at-a-time mode, data is pulled only when the driver flags a completed
             ' scan.
-            If (processOneScanAtATime = 0) Or (bstatus <> 0) Then
+            If (processOneScanAtATime = 0) Or (pullsToTheEndOfAScan <> 0) Then
                 'Get next digitize ScanArray and store scan data in "data" array
                 For cNum = 0 To (numDigiCh - 1)
-                    pt2pull_bLock = 0 'this gets locked onto "true" when a scan is finished
+                    workWithTheDriverRamBuffer = 0
                     i16 = Access_Digitized_Data_In_Ram_Buffer_32or64(digiChAddr(cNum).chAddrDLL _
-                                         , pt2pull_bLock _
-                                         , TIME_THIS_DATA_ACCESS_STARTED _
-                                         , FIRSTPT_2PULL _
+                                         , workWithTheDriverRamBuffer _
+                                         , bufferStart_64bit_address _
+                                         , pointToPullindex_base1 _
                                          , ptsTransferred _
                                          , firstScanNumToPull_base1 _
                                          )
-                    If (ErrorHere(CType(i16, Short), "AccessDigitizeData()")) Then Exit Do 'break out of loop
+                    If (ErrorHere(i16, "AccessDigitizeData()")) Then Exit Do 'break out of loop
                     masterOn = CShort(False)
                     If (masterOn) Then
-                        first_pt = FIRSTPT_2PULL - 1
+                        first_pt = pointToPullindex_base1 - 1
                         last_pt = first_pt + ptsTransferred - 1
                         For c = first_pt To last_pt
                             allData = gDigiChan(cNum).dataArrayY.data(CInt(c))
@@ -750,7 +744,7 @@ ExitHere:
                     End If
                 Next cNum
             End If
-        Loop While pt2pull_eLock = 0
+        Loop While theNextDataAccIsTheLast = 0
 
 CleanUp:
 
@@ -890,37 +884,35 @@ CleanUp:
                                         ) As Short
         Dim eq As Short 'eq = Error Type Query
         Dim cNum As Short
-        Dim i As Integer
         Dim size As Long
 
         eq = DisableAllChannelsForDigitizing()
-        If (ErrorHere(CType(eq, Short), "DisableAllChannelsForDigitizing")) Then Return eq
+        If (ErrorHere(eq, "DisableAllChannelsForDigitizing")) Then Return eq
         For cNum = 0 To (numDigiCh - 1)
-            i = cNum
             ' Each array may be pinned once per attach/detach pair. Pinning twice would leak the
             ' first GCHandle.
-            If (digiChAddr(i).dataArrayY.arrayIsPinned) Then
+            If (digiChAddr(cNum).dataArrayY.arrayIsPinned) Then
                 Throw New Exception("Need to call VBDataBuffers_DetachFromDLLUserBuffers() before re-pinning.")
             Else
                 ' The array is sized before pinning because a later ReDim would move it away from
                 ' the address given to the driver.
-                ReDim Preserve digiChAddr(i).dataArrayY.data(CInt(digiChAddr(i).dataArrayY.numBufferPts))
-                digiChAddr(i).dataArrayY.pinnedAddress = VbFlt32Array_to_Address(digiChAddr(i).dataArrayY.data, digiChAddr(i).dataArrayY.gcHandle)
-                digiChAddr(i).dataArrayY.arrayIsPinned = True
+                ReDim Preserve digiChAddr(cNum).dataArrayY.data(CInt(digiChAddr(cNum).dataArrayY.numBufferPts))
+                digiChAddr(cNum).dataArrayY.pinnedAddress = VbFlt32Array_to_Address(digiChAddr(cNum).dataArrayY.data, digiChAddr(cNum).dataArrayY.gcHandle)
+                digiChAddr(cNum).dataArrayY.arrayIsPinned = True
             End If
             'Both of these Set_iNet_Field() commands must come before the Set_iNet_TIMING_Parameters() commands in the Digitize_iNet_Data() command.
             'Enable user buffers for digitizing
             ' 2 Uses userAddress that is set in conjunction with the second calling argument
-            eq = SetField_int64(digiChAddr(cNum).chAddrDLL, -16, 2, digiChAddr(i).dataArrayY.pinnedAddress)
-            If (ErrorHere(CType(eq, Short), "SetField_int32(userAddr)")) Then Exit For
+            eq = SetField_int64(digiChAddr(cNum).chAddrDLL, -16, 2, digiChAddr(cNum).dataArrayY.pinnedAddress)
+            If (ErrorHere(eq, "SetField_int32(userAddr)")) Then Exit For
             ' 3 Uses userBuffSize of length size to pass size to instruNet device driver
             size = 4 * ptsPerScan
             'This one must come AFTER setting the pinned address of the array
             eq = SetField_int64(digiChAddr(cNum).chAddrDLL, -16, 3, size)
-            If (ErrorHere(CType(eq, Short), "SetField_int32(userBuffSize)")) Then Exit For
+            If (ErrorHere(eq, "SetField_int32(userBuffSize)")) Then Exit For
             'This gets set once for each buffer
             eq = SetField_int32(digiChAddr(cNum).chAddrDLL, -16, 1, 1)
-            If (ErrorHere(CType(eq, Short), "SetField_int32(digitizeOnOff)")) Then Exit For
+            If (ErrorHere(eq, "SetField_int32(digitizeOnOff)")) Then Exit For
         Next
 
         VbDataBuffers_AttachToDLLUserBuffers = eq
@@ -939,39 +931,39 @@ CleanUp:
         Dim i As Integer
         Dim eq As Short
         Dim add_lastDatum As Double
-        Dim ns As Long
+        Dim numBytes As Long
 
         eq = Set_iNet_TIMING_Parameters_32or64(gSampleRate_nextDigi, gPtsPerScan_nextDigi + 6, gNumScans, gContinuousScans, 2, 1, 1)
-        If (ErrorHere(CType(eq, Short), "ctd1")) Then Exit Sub
+        If (ErrorHere(eq, "ctd1")) Then Exit Sub
         eq = DisableAllChannelsForDigitizing()
-        If (ErrorHere(CType(eq, Short), "ctd2")) Then Exit Sub
+        If (ErrorHere(eq, "ctd2")) Then Exit Sub
 
         For i = 0 To (gNumDigiCh - 1)
             eq = SetField_int32(gDigiChan(i).chAddrDLL, -7, 1, 1)
-            If (ErrorHere(CType(eq, Short), "ctd3")) Then Exit Sub
+            If (ErrorHere(eq, "ctd3")) Then Exit Sub
         Next
         SET_UP_DIGITIZATION()
 
         For i = 0 To (gNumDigiCh - 1)
             dvrSize = GetField_int64(gDigiChan(i).chAddrDLL, -15, 3, eq)
-            If (ErrorHere(CType(eq, Short), "ctd6")) Then Exit For
+            If (ErrorHere(eq, "ctd6")) Then Exit For
 
             ' Both sizes are in bytes: 1000 valid points need 4000 bytes. Data larger than the
             ' driver buffer is not copied.
-            ns = gDigiChan(i).dataArrayY.numValidPts * 4
-            If (ns > dvrSize) Then
-                ErrorHere(CShort(1), "BufferTooSmall")
+            numBytes = gDigiChan(i).dataArrayY.numValidPts * 4
+            If (numBytes > dvrSize) Then
+                ErrorHere(1, "BufferTooSmall")
                 Exit For
             End If
             dvrAdd = GetField_int64(gDigiChan(i).chAddrDLL, -15, 2, eq)
-            If (ErrorHere(CType(eq, Short), "ctd7")) Then Exit For
-            If (ns > 0) Then add_lastDatum = gDigiChan(i).dataArrayY.data(CInt(((ns / 4) - 1)))
-            iNet_memcopy_flt32_addr(gDigiChan(i).dataArrayY.data, dvrAdd, CLng((ns / 4)))
+            If (ErrorHere(eq, "ctd7")) Then Exit For
+            If (numBytes > 0) Then add_lastDatum = gDigiChan(i).dataArrayY.data(CInt(((numBytes / 4) - 1)))
+            iNet_memcopy_flt32_addr(gDigiChan(i).dataArrayY.data, dvrAdd, CLng((numBytes / 4)))
 
             'intializes numPoints transfered by memcpy the size of the VB array, the mem_copy is not
             'memcopy_andswap, so this should be acknoleged as number of array points.
-            eq = SetField_int64(gDigiChan(i).chAddrDLL, -15, 5, CLng((ns / 4)))
-            If (ErrorHere(CType(eq, Short), "ctd8")) Then Exit For
+            eq = SetField_int64(gDigiChan(i).chAddrDLL, -15, 5, CLng((numBytes / 4)))
+            If (ErrorHere(eq, "ctd8")) Then Exit For
         Next
     End Sub
 
@@ -989,9 +981,9 @@ CleanUp:
 
         For i = 0 To (gNumDigiCh - 1) 'for each channel of the digitize list
             dvrAdd = GetField_int64(gDigiChan(i).chAddrDLL, -15, 2, eq)
-            If (ErrorHere(CType(eq, Short), "cfd1")) Then Exit For
+            If (ErrorHere(eq, "cfd1")) Then Exit For
             dvrSize = GetField_int64(gDigiChan(i).chAddrDLL, -15, 3, eq)
-            If (ErrorHere(CType(eq, Short), "cfd2")) Then Exit For
+            If (ErrorHere(eq, "cfd2")) Then Exit For
             With gDigiChan(i)
                 ' Driver size is in bytes, so it is divided by 4. The count is capped at
                 ' numBufferPts so the copy fits the VB array.
@@ -1005,7 +997,7 @@ CleanUp:
                 ReDim Preserve .dataArrayY.data(CInt(.dataArrayY.numBufferPts))
                 If (vb_numPointsToTake > 0) Then iNet_memcopy_addr_flt32(dvrAdd, .dataArrayY.data, vb_numPointsToTake)
                 eq = SetField_int32(gDigiChan(i).chAddrDLL, -7, 1, 2)
-                If (ErrorHere(CType(eq, Short), "cfd3")) Then Exit For
+                If (ErrorHere(eq, "cfd3")) Then Exit For
             End With
         Next
     End Sub
@@ -1020,42 +1012,40 @@ CleanUp:
         Dim eq As Short 'eq=error query
         Dim i As Integer
         Dim dvrAdd As Long
-        Dim va As Double
-        Dim ia As Integer
-        Dim mie As Short
+        Dim bufferState As Double
+        Dim checkDriverBuffer As Short
 
         For i = 0 To (numDigiCh - 1)
-            mie = CShort(0)
-            If (mie) Then
+            checkDriverBuffer = 0
+            If (checkDriverBuffer) Then
                 'Turn off digitizing if it has not done so already
-                va = GetField_int32(digiChAddr(i).chAddrDLL, -15, 1, eq)
-                If (ErrorHere(CType(eq, Short), "SetField_int32(userAddr)")) Then Exit For
+                bufferState = GetField_int32(digiChAddr(i).chAddrDLL, -15, 1, eq)
+                If (ErrorHere(eq, "SetField_int32(userAddr)")) Then Exit For
                 'Validity Test
-                If (va = 1) Then
+                If (bufferState = 1) Then
                     MsgBox("aaa")
                 End If
                 dvrAdd = GetField_int64(digiChAddr(i).chAddrDLL, -15, 2, eq)
-                If (ErrorHere(CType(eq, Short), "SetField_int64(userAddr)")) Then Exit For
+                If (ErrorHere(eq, "SetField_int64(userAddr)")) Then Exit For
                 If (dvrAdd <> 0) Then MsgBox("bbb")
             End If
 
 
             '     DISABLE CHANNELS STATE
             eq = SetField_int32(digiChAddr(i).chAddrDLL, -7, 1, 2)
-            If (ErrorHere(CType(eq, Short), "SetField_int32(dispOnOff)")) Then Exit For
+            If (ErrorHere(eq, "SetField_int32(dispOnOff)")) Then Exit For
             eq = SetField_int64(digiChAddr(i).chAddrDLL, -16, 2, 0) 'eq=OK
-            If (ErrorHere(CType(eq, Short), "SetField_int64(userAddr)")) Then Exit For
+            If (ErrorHere(eq, "SetField_int64(userAddr)")) Then Exit For
             eq = SetField_int64(digiChAddr(i).chAddrDLL, -16, 3, 0)
-            If (ErrorHere(CType(eq, Short), "SetField_int64(userBuffSize)")) Then Exit For
+            If (ErrorHere(eq, "SetField_int64(userBuffSize)")) Then Exit For
             eq = SetField_int32(digiChAddr(i).chAddrDLL, -16, 1, 2)
-            If (ErrorHere(CType(eq, Short), "SetField_int32(userBuffSize)")) Then Exit For
+            If (ErrorHere(eq, "SetField_int32(userBuffSize)")) Then Exit For
 
-            ia = i
-            If (gDigiChan(ia).dataArrayY.arrayIsPinned) Then
-                gDigiChan(ia).dataArrayY.gcHandle.Free()
-                gDigiChan(ia).dataArrayY.gcHandle = New GCHandle
-                gDigiChan(ia).dataArrayY.pinnedAddress = 0
-                gDigiChan(ia).dataArrayY.arrayIsPinned = False
+            If (gDigiChan(i).dataArrayY.arrayIsPinned) Then
+                gDigiChan(i).dataArrayY.gcHandle.Free()
+                gDigiChan(i).dataArrayY.gcHandle = New GCHandle
+                gDigiChan(i).dataArrayY.pinnedAddress = 0
+                gDigiChan(i).dataArrayY.arrayIsPinned = False
             End If
         Next
         VbDataBuffers_DetachFromDLLUserBuffers = eq
@@ -1068,45 +1058,45 @@ CleanUp:
         ' partway leaves a partial list.
         DigitizeList_ResetList()
 
-        Dim ub_r_net As Byte
-        Dim ub_r_device As Byte
-        Dim ub_r_module As Byte
-        Dim ub_r As Byte
-        Dim mie2 As Short
+        Dim netNum As Byte
+        Dim devNum As Byte
+        Dim modNum As Byte
+        Dim chanNum As Byte
+        Dim digitizeState As Short
         Dim numNets As Short
         Dim numDevices As Short
         Dim numModules As Short
         Dim numChan As Short
-        Dim mie1 As Short
+        Dim fieldExists As Short
 
         DigitizeList_CopyFromDriverDLL = 0
         numNets = GET_NUMBER_OF_NETWORKS()
         If (GotErrorOnLastRoutine("GET_NUMBER_OF_NETWORKS()")) Then Exit Function
         ' Networks, devices, modules and channels are numbered from 1. CByte raises an
         ' OverflowException for counts above 255.
-        For ub_r_net = 1 To CByte(numNets)
-            numDevices = GET_NUMBER_OF_DEVICES(ub_r_net)
+        For netNum = 1 To CByte(numNets)
+            numDevices = GET_NUMBER_OF_DEVICES(netNum)
             If (GotErrorOnLastRoutine("GET_NUMBER_OF_DEVICES()")) Then Exit Function
-            For ub_r_device = 1 To CByte(numDevices)
-                numModules = GET_NUMBER_OF_MODULES(ub_r_net, ub_r_device)
+            For devNum = 1 To CByte(numDevices)
+                numModules = GET_NUMBER_OF_MODULES(netNum, devNum)
                 If (GotErrorOnLastRoutine("GET_NUMBER_OF_MODULES()")) Then Exit Function
-                For ub_r_module = 1 To CByte(numModules)
-                    numChan = GET_NUMBER_OF_CHANNELS(ub_r_net, ub_r_device, ub_r_module)
+                For modNum = 1 To CByte(numModules)
+                    numChan = GET_NUMBER_OF_CHANNELS(netNum, devNum, modNum)
                     If (GotErrorOnLastRoutine("GET_NUMBER_OF_CHANNELS()")) Then Exit Function
-                    For ub_r = 1 To CByte(numChan)
-                        mie1 = THIS_FIELD_EXISTS(ub_r_net, ub_r_device, ub_r_module, ub_r, -7, 1)
-                        If (mie1) Then
-                            mie2 = CShort(iNet_int32(ub_r_net, ub_r_device, ub_r_module, ub_r _
+                    For chanNum = 1 To CByte(numChan)
+                        fieldExists = THIS_FIELD_EXISTS(netNum, devNum, modNum, chanNum, -7, 1)
+                        If (fieldExists) Then
+                            digitizeState = CShort(iNet_int32(netNum, devNum, modNum, chanNum _
                                      , -7, 1, 1 _
                                      , 0))
 
                             ' Only channels whose field reads 1 are added, all with the same
                             ' massage type and segment-processor setting.
-                            If (mie2 = 1) Then
+                            If (digitizeState = 1) Then
                                 'massage type has to do with preprocesing of digitized data right after acquistion.
                                 'The first time the variable gDigiChan.massageType gets set after adding a channel to the digitizeList, the dataArray gets reset based
                                 'on what massage type you will use on the data.
-                                DigitizeList_AddOneItem(CType(ub_r_net, Short), CType(ub_r_device, Short), CType(ub_r_module, Short), CType(ub_r, Short), massageType, runEndUser_SegmentProcessor)
+                                DigitizeList_AddOneItem(netNum, devNum, modNum, chanNum, massageType, runEndUser_SegmentProcessor)
                             End If
                         End If
                     Next 'Channel
@@ -1124,22 +1114,22 @@ CleanUp:
         Dim i As Integer
         Dim er As Short
         er = DisableAllChannelsForDigitizing()
-        If (ErrorHere(CType(er, Short), "dpmasr0")) Then GoTo errorHandler06
+        If (ErrorHere(er, "dpmasr0")) Then GoTo errorHandler06
         For i = 0 To (gNumDigiCh - 1)
             er = SetField_int32(gDigiChan(i).chAddrDLL, -7, 1, 1)
-            If (ErrorHere(CType(er, Short), "dpmasr1")) Then GoTo errorHandler06
+            If (ErrorHere(er, "dpmasr1")) Then GoTo errorHandler06
         Next
         '---------- Actually do the first digitizing function that gets the sample rate of the data--------
         'we turn on digitizing just so we can run the SET_UP_DIGITIZATION() macro in ways that do not create new digitize buffers.
         er = Set_iNet_TIMING_Parameters_32or64(gSampleRate_nextDigi, gPtsPerScan_nextDigi, gNumScans, gContinuousScans, 2, 1, 1)
-        If (ErrorHere(CType(er, Short), "dpmasr2")) Then GoTo errorHandler06
+        If (ErrorHere(er, "dpmasr2")) Then GoTo errorHandler06
         ' Timing is applied to the listed channels only long enough to read back the achieved
         ' rate. Channels are disabled again afterwards.
         SET_UP_DIGITIZATION()
 
         DigitizeProcess_MeasureActualSampleRate = CSng(GET_SAMPLE_RATE_IN_HZ(1))
         er = DisableAllChannelsForDigitizing()
-        If (ErrorHere(CType(er, Short), "dpmasr3")) Then GoTo errorHandler06
+        If (ErrorHere(er, "dpmasr3")) Then GoTo errorHandler06
 
         Exit Function 'no errors
 errorHandler06:
