@@ -35,10 +35,10 @@ Partial Public Class EndUser_Window
         Static FirstTimeInHere As Boolean = False
         Dim iErrorCode As Short
         Dim localStr As String
-        Dim theScanIndex As Short
+        Dim cNum As Short
         Dim lenVar As Long
         Dim iii As Long
-        Dim echo_f, localSum, localAvg As Double
+        Dim localSum, localAvg As Double
         Dim numHighSpeedVin As Short
         Dim InputVoltage As Single
         Dim VoutAddr As Short
@@ -55,7 +55,7 @@ Partial Public Class EndUser_Window
 
             ' You MUST call Initialize_instruNet_MAIN() ONLY ONCE in your program.  You should call it FIRST,
             ' before any other instruNet call.
-            Initialize_instruNet_MAIN(Me, DefInstance, 1)
+            Initialize_instruNet_MAIN(Me, DefInstance, wJumpIntoDemoModeIfNoDeviceExists)
 
             localStr = "We just loaded the instruNet driver successfully (good!)."
             ' Notes is handed to Setup_ListBox before the first Print_to_ListBox call, which
@@ -140,9 +140,9 @@ Partial Public Class EndUser_Window
         DigitizeList_ResetList()
         ' A return of 0 means the channel was not added. The short messages tell the three calls
         ' apart.
-        If DigitizeList_AddOneItem_ChAddrP(VIn(0), 1, 0) = 0 Then EndProgram_iNet("a")
-        If DigitizeList_AddOneItem_ChAddrP(VIn(1), 1, 0) = 0 Then EndProgram_iNet("b")
-        If DigitizeList_AddOneItem_ChAddrP(VIn(2), 1, 0) = 0 Then EndProgram_iNet("c")
+        If DigitizeList_AddOneItem_ChAddrP(VIn(0), jNoMassage, 0) = 0 Then EndProgram_iNet("a")
+        If DigitizeList_AddOneItem_ChAddrP(VIn(1), jNoMassage, 0) = 0 Then EndProgram_iNet("b")
+        If DigitizeList_AddOneItem_ChAddrP(VIn(2), jNoMassage, 0) = 0 Then EndProgram_iNet("c")
 
         ' Call DigitizeProcess_Start().  This starts the digitization
         ' process; since gWaitTillDigitizationCompletes is True, it returns when the
@@ -151,15 +151,14 @@ Partial Public Class EndUser_Window
 
         Print_to_ListBox("")
         Print_to_ListBox("Digitize Results:")
-        ' theScanIndex indexes the digitized channels, 0 to gNumDigiCh - 1, not scans; gNumScans
+        ' cNum indexes the digitized channels, 0 to gNumDigiCh - 1, not scans; gNumScans
         ' is 1.
-        For theScanIndex = 0 To gNumDigiCh - 1
+        For cNum = 0 To gNumDigiCh - 1
 
-            With gDigiChan(theScanIndex)
+            With gDigiChan(cNum)
 
                 ' The "lenVar" variable is now equal to the index of the last point that contains real data.
                 lenVar = .dataArrayY.numValidPts - 1
-                echo_f = .dataArrayY.ptsPerXunit - 1
 
                 ' Now perform a normal average.  Make localSum equal to 0 before the
                 ' average is about to take place.
@@ -176,11 +175,11 @@ Partial Public Class EndUser_Window
 
                 ' Str adds a leading space to non-negative numbers, so no extra space is needed
                 ' after "#" or before each value.
-                localStr = "Digitize Channel #" + Str(theScanIndex) + ": " + Str(.dataArrayY.numValidPts) + " points, " + Str(.dataArrayY.ptsPerXunit) + " sample rate, " + Str(localAvg) + " average value "
+                localStr = "Digitize Channel #" + Str(cNum) + ": " + Str(.dataArrayY.numValidPts) + " points, " + Str(.dataArrayY.ptsPerXunit) + " sample rate, " + Str(localAvg) + " average value "
                 Print_to_ListBox(localStr)
 
             End With
-        Next theScanIndex
+        Next cNum
 
         MsgBox("We digitized beautifully, and are now done!")
 
@@ -203,9 +202,7 @@ Partial Public Class EndUser_Window
     Public Function Exercise_The_iNet_Macros() As Short
         Dim myStrings(6) As String
         Dim myAddresses(1) As chAddrP
-        Dim numItemsInPull As Long = 4
-        Dim myWindow(gMAX_NUM_DIGI_CH_IN_SYSTEM_iNet32dll) As chAddrP
-        Dim maxWindowItems As Integer = gMAX_NUM_DIGI_CH_IN_SYSTEM_iNet32dll * 4
+        Dim myChannels(gMAX_NUM_DIGI_CH_IN_SYSTEM_iNet32dll) As chAddrP
         Dim CHANNEL_Address As chAddrP
         Dim applicationFlags As Integer
         Dim channelCategory As Short
@@ -222,48 +219,48 @@ Partial Public Class EndUser_Window
         Dim temp_f As Single
         Dim hardwareStatus As Short
         Dim checkField, networkBps As Integer
-        Dim bytesPerScan As Long
-        Dim grabMeModModNum, which1stModCh As Short
-        Dim minValue As Single
+        Dim pointsOrScans As Long
+        Dim grabMeModModNum, moduleModelNum As Short
+        Dim moduleTempC As Single
         Dim grabMeModuleNetNum As Short
         Dim TestValues() As Short
         Dim numVinFound, totalChannels As Short
         Dim temp_i As Integer
-        Dim bStatusOk, channelDirection As Boolean
+        Dim bStatusOk, channelsFound As Boolean
         Dim startCursor As Cursor
         Dim whichSettingGroupNumOrType As Short = 1
         whichField = 1
         Dim showErrMsgBox, showErrCode As Short
-        Dim nextInputNotOutput, whichNet, whichDev As Short
-        Dim numModuleChannels, firstChannelNumber_BASE0, maxSpeed_NoDelayAllowed As Short
+        Dim channelExists, channelIsUseable, channelIsSimulated As Short
+        Dim moduleExists, moduleIsUseable, moduleIsSimulated As Short
         Dim errorCode As Short
         Dim getValue As Boolean
-        Dim errMsg As String = ""
+        Dim channelValueStr As String = ""
 
         'NOTE: This VB module has a very simple procedure to look up an instruNet address on a module/channel.  Please feel free to cut and paste these code lines into your application and change it accordingly depending on your modules and application.
 
         bStatusOk = Get_List_of_Voltage_Input_Channels__VB(myAddresses, gZeroStart_ChAddr, 0, 1, -1, 0, -1, 0, 0, 0, numVinFound)
-        Dim const_1_for_input_Or_minus_1_for_output As Short
-        Dim possibleSpeeds As Single
+        Dim wiringBoxModelNum As Short
+        Dim wiringBoxTempC As Single
 
         ' myAddresses(0) is only read after this check, so a failed lookup exits before using it.
         If bStatusOk = False Then Exit Function
 
         'Get Channel Information
         GetChannelAddress(myAddresses(0), grabMeModuleNetNum, grabMeModuleDevNum, grabMeModModNum, grabMeModChNum)
-        errorCode = Get_Channel_Information(myAddresses(0), grabMeModuleNetNum, grabMeModuleDevNum, grabMeModModNum, grabMeModChNum, nextInputNotOutput, whichNet, whichDev, typeOfChannel, channelCategory, directionFlags, applicationFlags, which1stModCh)
+        errorCode = Get_Channel_Information(myAddresses(0), grabMeModuleNetNum, grabMeModuleDevNum, grabMeModModNum, grabMeModChNum, channelExists, channelIsUseable, channelIsSimulated, typeOfChannel, channelCategory, directionFlags, applicationFlags, moduleModelNum)
         errorCode = LoadChannelAddress(CHANNEL_Address, grabMeModuleNetNum, grabMeModuleDevNum, grabMeModModNum, grabMeModChNum)
 
-        ' grabMeModChNum, which1stModCh and, at the next call, grabMeModModNum are set to -1
+        ' grabMeModChNum, moduleModelNum and, at the next call, grabMeModModNum are set to -1
         ' before these queries. Every later GET_ call passes these variables on, so those calls
         ' see -1 unless the driver writes a value back.
         grabMeModChNum = -1
-        which1stModCh = -1
-        errorCode = Get_Channel_Information(myAddresses(0), grabMeModuleNetNum, grabMeModuleDevNum, grabMeModModNum, grabMeModChNum, nextInputNotOutput, whichNet, whichDev, typeOfChannel, channelCategory, directionFlags, applicationFlags, which1stModCh)
+        moduleModelNum = -1
+        errorCode = Get_Channel_Information(myAddresses(0), grabMeModuleNetNum, grabMeModuleDevNum, grabMeModModNum, grabMeModChNum, channelExists, channelIsUseable, channelIsSimulated, typeOfChannel, channelCategory, directionFlags, applicationFlags, moduleModelNum)
         grabMeModModNum = -1
-        which1stModCh = -1
-        errorCode = Get_Module_Information(myAddresses(0), 0, grabMeModuleNetNum, grabMeModuleDevNum, grabMeModModNum, numModuleChannels, firstChannelNumber_BASE0, maxSpeed_NoDelayAllowed, applicationFlags, which1stModCh, const_1_for_input_Or_minus_1_for_output, minValue, possibleSpeeds)
-        channelDirection = Get_M_Channels_starting_At_The_Nth_Channel_WithinTheEntireSystem__VB(myWindow, gZeroStart_ChAddr, 2, 3, totalChannels)
+        moduleModelNum = -1
+        errorCode = Get_Module_Information(myAddresses(0), 0, grabMeModuleNetNum, grabMeModuleDevNum, grabMeModModNum, moduleExists, moduleIsUseable, moduleIsSimulated, applicationFlags, moduleModelNum, wiringBoxModelNum, moduleTempC, wiringBoxTempC)
+        channelsFound = Get_M_Channels_starting_At_The_Nth_Channel_WithinTheEntireSystem__VB(myChannels, gZeroStart_ChAddr, 2, 3, totalChannels)
 
         checkField = GET_CHANNEL_IN_OR_OUT_DIRECTION(grabMeModuleNetNum, grabMeModuleDevNum, grabMeModModNum, grabMeModChNum)
         typeOfChannel = GET_CHANNEL_TYPE(grabMeModuleNetNum, grabMeModuleDevNum, grabMeModModNum, grabMeModChNum)
@@ -374,27 +371,27 @@ Partial Public Class EndUser_Window
         Result = SET_SAMPLE_RATE_IN_HZ(grabMeModuleNetNum, temp_d)
 
         'Get the current points per scan
-        bytesPerScan = GET_POINTS_PER_SCAN(grabMeModuleNetNum)
+        pointsOrScans = GET_POINTS_PER_SCAN(grabMeModuleNetNum)
         ' A Long divided with / gives a Double, which Option Strict Off rounds back into the Long
         ' using banker's rounding. So 1000 becomes 500, 5 becomes 2, 7 becomes 4 and 1 becomes 0.
         ' Unlike the scan count below, a 0 here is passed on unchanged.
-        bytesPerScan = bytesPerScan / 2
+        pointsOrScans = pointsOrScans / 2
 
         ' Set the current points per scan
-        Result = SET_POINTS_PER_SCAN(grabMeModuleNetNum, bytesPerScan)
+        Result = SET_POINTS_PER_SCAN(grabMeModuleNetNum, pointsOrScans)
 
         ' Get the current Number of Scans.
-        bytesPerScan = GET_NUMBER_OF_SCANS(grabMeModuleNetNum)
-        ' The scan count is halved the same way and reuses bytesPerScan, which holds a point count
+        pointsOrScans = GET_NUMBER_OF_SCANS(grabMeModuleNetNum)
+        ' The scan count is halved the same way and reuses pointsOrScans, which holds a point count
         ' above and a scan count here. For example, 3 scans become 2.
-        bytesPerScan = bytesPerScan / 2
+        pointsOrScans = pointsOrScans / 2
 
         ' A single scan halves to 0.5, which rounds to 0, so the count is forced back to at least
         ' 1.
-        If bytesPerScan <= 0 Then bytesPerScan = 1
+        If pointsOrScans <= 0 Then pointsOrScans = 1
 
         'Set the current Number of Scans.
-        Result = SET_NUMBER_OF_SCANS(grabMeModuleNetNum, bytesPerScan)
+        Result = SET_NUMBER_OF_SCANS(grabMeModuleNetNum, pointsOrScans)
 
         'Get the current Scan Mode.
         checkField = GET_SCAN_MODE(grabMeModuleNetNum)
@@ -459,7 +456,7 @@ Partial Public Class EndUser_Window
         checkField = GET_CHANNEL_VALUE_INT32(grabMeModuleNetNum, grabMeModuleDevNum, grabMeModModNum, grabMeModChNum)
 
         'Read the channel value as a string.
-        Result = GET_CHANNEL_VALUE_VbString(grabMeModuleNetNum, grabMeModuleDevNum, grabMeModModNum, grabMeModChNum, errMsg)
+        Result = GET_CHANNEL_VALUE_VbString(grabMeModuleNetNum, grabMeModuleDevNum, grabMeModModNum, grabMeModChNum, channelValueStr)
 
         'Set the floating point value of a channel.
         Result = SET_CHANNEL_VALUE_FLT32(0, 0, 1, 3, temp_f)
@@ -598,21 +595,21 @@ Partial Public Class EndUser_Window
         '
         ' The text that is printed is also returned in message.
         '
-        Dim fieldName, returnedNameC As String
+        Dim fieldName, fieldValue As String
         Dim return_errcode As Short
 
         fieldName = ""
-        returnedNameC = ""
+        fieldValue = ""
 
         ' Get the field's name
         return_errcode = iNet_VB_cString(netNum, devNum, modNum, chNum, settingGroupNumOrType, fieldNum, 3, fieldName)
         If ErrorHere(return_errcode, "iNet_VB_cString(fieldName)") Then Return return_errcode
 
         ' Get the field's value as a string
-        return_errcode = iNet_VB_cString(netNum, devNum, modNum, chNum, settingGroupNumOrType, fieldNum, 1, returnedNameC)
+        return_errcode = iNet_VB_cString(netNum, devNum, modNum, chNum, settingGroupNumOrType, fieldNum, 1, fieldValue)
         If ErrorHere(return_errcode, "iNet_VB_cString(fieldName)") Then Return return_errcode
         '
-        message = "(" + Str(netNum) + "," + Str(devNum) + "," + Str(modNum) + "," + Str(chNum) + ") = " + fieldName + " = " + returnedNameC
+        message = "(" + Str(netNum) + "," + Str(devNum) + "," + Str(modNum) + "," + Str(chNum) + ") = " + fieldName + " = " + fieldValue
         Print_to_ListBox(message)
 
         Return (return_errcode)
@@ -626,21 +623,21 @@ Partial Public Class EndUser_Window
         ' The user enters the address of a field, which is then printed; the user can
         ' then modify its value, look at another field, or exit.
         '
-        Dim i, whichMod As Short
-        Dim newName, flag, userVal As String
+        Dim i, commaPos As Short
+        Dim newValue, addressStr, userVal As String
         Dim iNetAddress(6) As Short
-        Dim firstPass As Short
-        Dim errcounter As Short
+        Dim minValue As Short
+        Dim errorCode As Short
         Dim message As String = ""
 
         Print_to_ListBox("")
         Print_to_ListBox("Read and write fields:")
         'Enter the address of the field you want to read (or set).
-        errcounter = 0
+        errorCode = 0
         Do
-            flag = InputBox("Input netNum, devNum, modNum, chNum, setNum, fieldNum (e.g. 1,1,1,1,1,1) ? ")
+            addressStr = InputBox("Input netNum, devNum, modNum, chNum, setNum, fieldNum (e.g. 1,1,1,1,1,1) ? ")
             ' Cancel also returns an empty string, so it ends the exercise the same way.
-            If flag = "" Then
+            If addressStr = "" Then
                 Exit Do
 
             Else
@@ -649,14 +646,14 @@ Partial Public Class EndUser_Window
                 ' returns 0 and Mid keeps the whole remainder, so missing numbers repeat the last
                 ' one: "2,3" gives 2,3,3,3,3,3.
                 For i = 0 To 5
-                    iNetAddress(i) = Val(flag)
+                    iNetAddress(i) = Val(addressStr)
                     If i >= 2 Then
-                        firstPass = 1
+                        minValue = 1
                     Else
-                        firstPass = 0
+                        minValue = 0
                     End If
                     'the if statement below checks to see if the user exceeded the bounds, and quits the loop if he or she has
-                    If iNetAddress(i) < firstPass Or iNetAddress(i) > 20 Then
+                    If iNetAddress(i) < minValue Or iNetAddress(i) > 20 Then
                         MsgBox("Since you did not enter a valid address, we're going to proceed with the next exercise.")
 
                         Exit Do
@@ -664,8 +661,8 @@ Partial Public Class EndUser_Window
                     End If 'they are within bounds
 
                     'we then parse for the next number
-                    whichMod = InStr(1, flag, ",", CompareMethod.Text)
-                    flag = Mid(flag, whichMod + 1)
+                    commaPos = InStr(1, addressStr, ",", CompareMethod.Text)
+                    addressStr = Mid(addressStr, commaPos + 1)
 
                 Next i
 
@@ -673,18 +670,18 @@ Partial Public Class EndUser_Window
                 ' anything else reaches Exit While.
                 While True
 
-                    errcounter = PrintOneField_iNet(iNetAddress(0), iNetAddress(1), iNetAddress(2), iNetAddress(3), iNetAddress(4), iNetAddress(5), message)
+                    errorCode = PrintOneField_iNet(iNetAddress(0), iNetAddress(1), iNetAddress(2), iNetAddress(3), iNetAddress(4), iNetAddress(5), message)
                     userVal = InputBox("Do you want to Modify this field's value, Look at another field, or Exit (M, L, E)?  ")
                     'figure out the option they wish to go with
                     Select Case userVal
                         Case "M", "m"
 
-                            newName = InputBox("What is the new value ?")
+                            newValue = InputBox("What is the new value ?")
                             ' Selector 2 passes the entered text as the field's new value.
-                            errcounter = iNet_VB_cString(iNetAddress(0), iNetAddress(1), iNetAddress(2), iNetAddress(3), iNetAddress(4), iNetAddress(5), 2, newName)
+                            errorCode = iNet_VB_cString(iNetAddress(0), iNetAddress(1), iNetAddress(2), iNetAddress(3), iNetAddress(4), iNetAddress(5), 2, newValue)
                             ' A failed write leaves the While loop, and the failing code is
                             ' returned.
-                            If ErrorHere(errcounter, "ReadWriteFields_iNet()") Then Exit While
+                            If ErrorHere(errorCode, "ReadWriteFields_iNet()") Then Exit While
                             Continue While
 
                         Case "L", "l"
@@ -698,8 +695,8 @@ Partial Public Class EndUser_Window
                     Exit While
                 End While
 
-                ' errcounter holds the code from the last print or write, not a count.
-                ReadWriteFields_iNet = errcounter
+                ' errorCode holds the code from the last print or write.
+                ReadWriteFields_iNet = errorCode
 
             End If
 
@@ -789,7 +786,7 @@ Partial Public Class EndUser_Window
 
         ' Make sure that you call Initialize_instruNet_MAIN() before
         ' calling other instruNet functions from this window.
-        Initialize_instruNet_MAIN(Me, DefInstance, 1)
+        Initialize_instruNet_MAIN(Me, DefInstance, wJumpIntoDemoModeIfNoDeviceExists)
 
 
     End Sub
