@@ -71,7 +71,7 @@ Partial Friend Class EndUser_Window
 		'### It will be the same for every instruNet program you write and ANY instruNet ###
 		'### project you work on. Just copy it to new projects and NEVER ALTER it.        ###
 		'####################################################################################
-		Interface_Utilities.Initialize_instruNet_MAIN(Me, EndUser_Window.DefInstance, 1)
+		Interface_Utilities.Initialize_instruNet_MAIN(Me, EndUser_Window.DefInstance, Interface_Utilities.wJumpIntoDemoModeIfNoDeviceExists)
 		'####################################################################################
 		'####################################################################################
 		'####################################################################################
@@ -171,13 +171,13 @@ Partial Friend Class EndUser_Window
 	End Sub
 	
 	Private Sub Load_button_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles load_button.Click
-		' The second argument selects the operation: 2 loads here and 1 saves in
+		' The second argument selects the operation: iLoad here and iSave in
 		' Save_button_Click. The -1 values are passed the same way by both buttons.
-		Interface_Utilities.SaveOrLoad_DataAndState(-1, 2, -1, -1, -1, -1, -1, Display_Utilities.gEndUser_GRAPHICS)
+		Interface_Utilities.SaveOrLoad_DataAndState(-1, Interface_Utilities.iLoad, -1, -1, -1, -1, -1, Display_Utilities.gEndUser_GRAPHICS)
 	End Sub
 	
 	Private Sub Save_button_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Save_button.Click
-		Interface_Utilities.SaveOrLoad_DataAndState(-1, 1, -1, -1, -1, -1, -1, Display_Utilities.gEndUser_GRAPHICS)
+		Interface_Utilities.SaveOrLoad_DataAndState(-1, Interface_Utilities.iSave, -1, -1, -1, -1, -1, Display_Utilities.gEndUser_GRAPHICS)
 	End Sub
 	
 	Private Sub Setup_Button_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Setup_Button.Click

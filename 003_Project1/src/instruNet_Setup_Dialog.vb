@@ -62,8 +62,7 @@ Partial Friend Class instruNet_Setup_Dialog
 
     Private Sub OK_button_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles OK_button.Click
         Dim i As Short
-        Dim nGroupIndex As Short
-        Dim calledFromWhichFunction As Short
+        Dim boxNum As Short
 
         ' Val reads only a leading number, so "100x" gives 100 and blank or non-numeric text gives
         ' 0.
@@ -90,15 +89,14 @@ Partial Friend Class instruNet_Setup_Dialog
             Call DigitizeList_ResetDataArray(i)
         Next i
 
-        For nGroupIndex = 0 To gNumBoxes - 1
+        For boxNum = 0 To gNumBoxes - 1
             ' Boxes whose autoAddPolicy is 1 keep their channels as they are.
-            If gBox(nGroupIndex).autoAddPolicy <> 1 Then
-                Call AutoAddChannelsToThisDisplayBox(nGroupIndex, gEndUser_GRAPHICS)
+            If gBox(boxNum).autoAddPolicy <> 1 Then
+                Call AutoAddChannelsToThisDisplayBox(boxNum, gEndUser_GRAPHICS)
             End If
-        Next nGroupIndex
+        Next boxNum
 
-        calledFromWhichFunction = 11
-        Call Reset_Controls_AllBoxes(calledFromWhichFunction, gEndUser_GRAPHICS)
+        Call Reset_Controls_AllBoxes(11, gEndUser_GRAPHICS)
         Call Redraw_AllBoxes(gEndUser_GRAPHICS)
 
         DefInstance.Close()
