@@ -53,7 +53,7 @@ Partial Friend Class EndUser_Window
 	'******************************************************************************
 	'******************************************************************************
 	Public Sub EndUser_StartProgram()
-		Initialize_instruNet_MAIN(Me, EndUser_Window.DefInstance, 1)
+		Initialize_instruNet_MAIN(Me, EndUser_Window.DefInstance, wJumpIntoDemoModeIfNoDeviceExists)
 		Call Setup_TextBox(Notes)
 		' This sets a single scan of 10000 points at 1000 Hz, which is 10 seconds of data, with
 		' segment processing and post-acquisition analysis turned on.
@@ -76,12 +76,11 @@ Partial Friend Class EndUser_Window
 	'******************************************************************************
 	'******************************************************************************
 	Public Sub Setup_All_Displays_From_Scratch()
-		Dim optChPresent As Short
-		Dim numAt1kHz As Double
-		Dim roundToPts As Integer
+		Dim ptsPerHz As Double
+		Dim numFftPts As Integer
 		Dim powerOf2 As Integer
-		Dim numValInSearchStruct As Integer
-		Dim numLoadedInSearchStruct As Short
+		Dim searchArraySizeBytes As Integer
+		Dim numVinFound As Short
 		' Boxes and the digitize list are cleared first, so rebuilding after Setup does not add
 		' duplicate displays or channels.
 		ReDim gBox(0)
@@ -90,18 +89,17 @@ Partial Friend Class EndUser_Window
 		If gMAX_NUM_DIGI_CH_IN_SYSTEM_iNet32dll < 10 Then EndProgram_iNet("gMAX_NUM_DIGI_CH_IN_SYSTEM_iNet32dll had not been sent in vb init routine.")
 		' The bound is inclusive, giving gMAX_NUM_DIGI_CH_IN_SYSTEM_iNet32dll + 1 entries.
 		Dim dispChAddrP(gMAX_NUM_DIGI_CH_IN_SYSTEM_iNet32dll) As chAddrP
-		numValInSearchStruct = gMAX_NUM_DIGI_CH_IN_SYSTEM_iNet32dll * 4
-		optChPresent = 0
-		Call Get_List_of_Voltage_Input_Channels(dispChAddrP(0), numValInSearchStruct, gZeroStart_ChAddr, 0, gMAX_NUM_DIGI_CH_IN_SYSTEM_iNet32dll, -1, 0, -1, 0, 0, optChPresent, numLoadedInSearchStruct)
+		searchArraySizeBytes = gMAX_NUM_DIGI_CH_IN_SYSTEM_iNet32dll * 4
+		Call Get_List_of_Voltage_Input_Channels(dispChAddrP(0), searchArraySizeBytes, gZeroStart_ChAddr, 0, gMAX_NUM_DIGI_CH_IN_SYSTEM_iNet32dll, -1, 0, -1, 0, 0, 0, numVinFound)
 		' Two channels are required: channel 0 feeds the time and FFT displays, and channels 0 and
 		' 1 feed the X-Y display.
-		If numLoadedInSearchStruct < 2 Then
+		If numVinFound < 2 Then
 			EndProgram_iNet("we could not locate at least TWO high speed Vin+ channels")
 		End If
 		Dim retFlag As Short
-		retFlag = DigitizeList_AddOneItem_ChAddrP(dispChAddrP(0), 1, -1)
+		retFlag = DigitizeList_AddOneItem_ChAddrP(dispChAddrP(0), jNoMassage, -1)
 		If retFlag = 0 Then EndProgram_iNet("")
-		retFlag = DigitizeList_AddOneItem_ChAddrP(dispChAddrP(1), 1, -1)
+		retFlag = DigitizeList_AddOneItem_ChAddrP(dispChAddrP(1), jNoMassage, -1)
 		If retFlag = 0 Then EndProgram_iNet("")
 		' The requested rate is replaced by the rate actually measured, which can differ from what
 		' was asked for.
@@ -113,12 +111,12 @@ Partial Friend Class EndUser_Window
 		Add_One_DisplayBox_To_Window(_Box_1, hPos_scroll(1), vPos_scroll(1), DefInstance, "Frequency Waveforms", 1, gEndUser_GRAPHICS)
 		Call Add_One_Marker_To_OneBox(1)
 		' This sizes the spectrum axis from the requested scan length. For example, 10000 points
-		' gives powerOf2 = 13, 2^13 / 2 = 4096 roundToPts, and at 1000 Hz numAt1kHz = 4096 / 500 =
+		' gives powerOf2 = 13, 2^13 / 2 = 4096 numFftPts, and at 1000 Hz ptsPerHz = 4096 / 500 =
 		' 8.192.
 		powerOf2 = Int(Math.Log(gPtsPerScan_nextDigi) / Math.Log(2))
-		roundToPts = 2 ^ powerOf2 / 2
-		numAt1kHz = roundToPts / (gSampleRate_nextDigi / 2)
-		Call Add_NonDigitizeDisplay_To_OneBox(1, 1, roundToPts, gPtsPerScan_nextDigi, numAt1kHz, "fft", gEndUser_GRAPHICS)
+		numFftPts = 2 ^ powerOf2 / 2
+		ptsPerHz = numFftPts / (gSampleRate_nextDigi / 2)
+		Call Add_NonDigitizeDisplay_To_OneBox(1, 1, numFftPts, gPtsPerScan_nextDigi, ptsPerHz, "fft", gEndUser_GRAPHICS)
 		'
 		Add_One_DisplayBox_To_Window(_Box_2, hPos_scroll(2), vPos_scroll(2), DefInstance, "XY Display", 1, gEndUser_GRAPHICS)
 		Call Add_NonDigitizeDisplay_To_OneBox(2, 2, gPtsPerScan_nextDigi, gPtsPerScan_nextDigi, gSampleRate_nextDigi, "xy", gEndUser_GRAPHICS)
@@ -134,8 +132,6 @@ Partial Friend Class EndUser_Window
 		Dim numPts_dest As Long
 		Dim ptNum_dest As Long
 		Dim retFlag As Integer
-		Dim dispBox_VB As Integer
-		Dim dispDisp_VB As Integer
 		Dim xPtNum As Long
 		' The end point is inclusive, so a segment whose start equals its end holds one point.
 		segmentLen_ptNum = 1 + segmentEnd_ptNum - segmentStart_ptNum
@@ -148,21 +144,19 @@ Partial Friend Class EndUser_Window
 			If segmentEnd_ptNum = gPtsPerScan_currentData - 1 Then
 				plotBoxNum = 1
 				plotDispNum = 0
-				dispBox_VB = plotBoxNum
-				dispDisp_VB = plotDispNum
 				' The FFT takes the largest power-of-two block that fits in the scan. For example,
 				' 10000 points gives powerOf2 = 13, so numPts_dest = 8191 and the loop copies 8192
 				' points (0 to 8191). Points past that are left out of the spectrum.
 				powerOf2 = Int(Math.Log(segmentEnd_ptNum + 1) / Math.Log(2))
 				numPts_dest = 2 ^ powerOf2 - 1
-				If gBox(dispBox_VB).disp(dispDisp_VB).dataArrayY.data.Length < numPts_dest - 1 Then EndProgram_iNet("disp Buffer too short")
+				If gBox(plotBoxNum).disp(plotDispNum).dataArrayY.data.Length < numPts_dest - 1 Then EndProgram_iNet("disp Buffer too short")
 				If gDigiChan(cNum).dataArrayY.data.Length < numPts_dest - 1 Then EndProgram_iNet("digi Buffer too short")
 				For ptNum_dest = 0 To numPts_dest
-					gBox(dispBox_VB).disp(dispDisp_VB).dataArrayY.data(ptNum_dest) = gDigiChan(cNum).dataArrayY.data(ptNum_dest)
+					gBox(plotBoxNum).disp(plotDispNum).dataArrayY.data(ptNum_dest) = gDigiChan(cNum).dataArrayY.data(ptNum_dest)
 				Next
 				'
 				Call FFT_DataArray(gBox(plotBoxNum).disp(plotDispNum).dataArrayY, powerOf2, retFlag, gSampleRate_currentData)
-				Call hScale_SetPtsPerHscale_OneDisp(plotBoxNum, plotDispNum, gBox(dispBox_VB).disp(dispDisp_VB).dataArrayY.ptsPerXunit)
+				Call hScale_SetPtsPerHscale_OneDisp(plotBoxNum, plotDispNum, gBox(plotBoxNum).disp(plotDispNum).dataArrayY.ptsPerXunit)
 				Call Plot_Clear_OneDisp(plotBoxNum, plotDispNum, gEndUser_GRAPHICS)
 				Call Grid_Draw_OneDisp(plotBoxNum, plotDispNum, gBox(plotBoxNum), gBox(plotBoxNum).disp(plotDispNum), gEndUser_GRAPHICS)
 				Call Plot_Segment_OneDisp(plotBoxNum, plotDispNum, gBox(plotBoxNum), gBox(plotBoxNum).disp(plotDispNum), 0, gDigiChan(cNum).dataArrayY.numValidPts - 1, gEndUser_GRAPHICS)
@@ -172,27 +166,25 @@ Partial Friend Class EndUser_Window
 		If cNum = 1 Then
 			plotBoxNum = 2
 			plotDispNum = 0
-			dispBox_VB = plotBoxNum
-			dispDisp_VB = plotDispNum
 			' The X-Y buffers are sized, and the plot cleared, only when a segment starting at
 			' point 0 arrives. Later segments of the same scan write into these buffers, so each
 			' scan must begin with a segment whose start is 0.
 			If segmentStart_ptNum = 0 Then
-				ReDim gBox(dispBox_VB).disp(dispDisp_VB).dataArrayX.data(gPtsPerScan_currentData + 2)
-				ReDim gBox(dispBox_VB).disp(dispDisp_VB).dataArrayY.data(gPtsPerScan_currentData + 2)
-				gBox(dispBox_VB).disp(dispDisp_VB).dataArrayX.numBufferPts = gPtsPerScan_currentData
-				gBox(dispBox_VB).disp(dispDisp_VB).dataArrayY.numBufferPts = gPtsPerScan_currentData
+				ReDim gBox(plotBoxNum).disp(plotDispNum).dataArrayX.data(gPtsPerScan_currentData + 2)
+				ReDim gBox(plotBoxNum).disp(plotDispNum).dataArrayY.data(gPtsPerScan_currentData + 2)
+				gBox(plotBoxNum).disp(plotDispNum).dataArrayX.numBufferPts = gPtsPerScan_currentData
+				gBox(plotBoxNum).disp(plotDispNum).dataArrayY.numBufferPts = gPtsPerScan_currentData
 			End If
 			' X is taken from channel 0 and Y from channel 1 at the same point numbers. This
 			' relies on channel 0's data for this segment already being in its buffer when channel
 			' 1's segment is processed.
 			For xPtNum = segmentStart_ptNum To segmentEnd_ptNum
-				gBox(dispBox_VB).disp(dispDisp_VB).dataArrayX.data(xPtNum) = _
+				gBox(plotBoxNum).disp(plotDispNum).dataArrayX.data(xPtNum) = _
 				  gDigiChan(0).dataArrayY.data(xPtNum)
-				gBox(dispBox_VB).disp(dispDisp_VB).dataArrayY.data(xPtNum) = _
+				gBox(plotBoxNum).disp(plotDispNum).dataArrayY.data(xPtNum) = _
 				  gDigiChan(1).dataArrayY.data(xPtNum)
-				gBox(dispBox_VB).disp(dispDisp_VB).dataArrayX.numValidPts = segmentEnd_ptNum + 1
-				gBox(dispBox_VB).disp(dispDisp_VB).dataArrayY.numValidPts = segmentEnd_ptNum + 1
+				gBox(plotBoxNum).disp(plotDispNum).dataArrayX.numValidPts = segmentEnd_ptNum + 1
+				gBox(plotBoxNum).disp(plotDispNum).dataArrayY.numValidPts = segmentEnd_ptNum + 1
 			Next
 			If segmentStart_ptNum = 0 Then
 				Call Plot_Clear_OneDisp(plotBoxNum, plotDispNum, gEndUser_GRAPHICS)
@@ -210,7 +202,7 @@ Partial Friend Class EndUser_Window
 	'******************************************************************************
 	'******************************************************************************
 	Private Sub EndUser_Calculations()
-		Dim pNum As Integer
+		Dim cNum As Integer
 		Dim minVal As Double
 		Dim maxVal As Double
 		Dim minValPtNum As Long
@@ -227,8 +219,8 @@ Partial Friend Class EndUser_Window
 		ReDim gAnalysis_Max(gNumDigiCh)
 		ReDim gAnalysis_Min_PtNum(gNumDigiCh)
 		ReDim gAnalysis_Max_PtNum(gNumDigiCh)
-		For pNum = 0 To gNumDigiCh - 1
-			lastPoint = gDigiChan(pNum).dataArrayY.numValidPts - 1
+		For cNum = 0 To gNumDigiCh - 1
+			lastPoint = gDigiChan(cNum).dataArrayY.numValidPts - 1
 			' If a channel has no valid points the loop never runs. Min then stays 1e18, max stays
 			' -1e18, and both point numbers stay 0.
 			minVal = 1.0E+18
@@ -236,7 +228,7 @@ Partial Friend Class EndUser_Window
 			minValPtNum = 0
 			maxValPtNum = 0
 			For ptNum = 0 To lastPoint
-				dataVal = gDigiChan(pNum).dataArrayY.data(ptNum)
+				dataVal = gDigiChan(cNum).dataArrayY.data(ptNum)
 				' The strict comparisons keep the first point when equal extremes repeat.
 				If dataVal > maxVal Then
 					maxVal = dataVal
@@ -247,20 +239,19 @@ Partial Friend Class EndUser_Window
 					minValPtNum = ptNum
 				End If
 			Next
-			gAnalysis_Min(pNum) = minVal
-			gAnalysis_Max(pNum) = maxVal
-			gAnalysis_Min_PtNum(pNum) = minValPtNum
-			gAnalysis_Max_PtNum(pNum) = maxValPtNum
+			gAnalysis_Min(cNum) = minVal
+			gAnalysis_Max(cNum) = maxVal
+			gAnalysis_Min_PtNum(cNum) = minValPtNum
+			gAnalysis_Max_PtNum(cNum) = maxValPtNum
 		Next
 		Call Print_to_TextBox(VB6.Format(Today, "Long Date") & ", " & VB6.Format(TimeOfDay, "hh:mm:ss AMPM"))
 		Call Print_to_TextBox(" Sample Interval = " & Str(gSampleRate_currentData) & " [Hz]")
 		Call Print_to_TextBox(" Number of Data Points = " & Str(gPtsPerScan_currentData))
-		For pNum = 0 To gNumDigiCh - 1
-			Call iNet_VB_GetFieldcStr(gDigiChan(pNum), -6, 3, reportStr)
-			reportVar = ""
-			reportVar = " Channel#" & Str(pNum) & ", " & reportStr
-			reportVar = reportVar & ", Max = " & NumToStr(gAnalysis_Max(pNum))
-			reportVar = reportVar & ", Min = " & NumToStr(gAnalysis_Min(pNum))
+		For cNum = 0 To gNumDigiCh - 1
+			Call iNet_VB_GetFieldcStr(gDigiChan(cNum), -6, 3, reportStr)
+			reportVar = " Channel#" & Str(cNum) & ", " & reportStr
+			reportVar = reportVar & ", Max = " & NumToStr(gAnalysis_Max(cNum))
+			reportVar = reportVar & ", Min = " & NumToStr(gAnalysis_Min(cNum))
 			Call Print_to_TextBox(reportVar)
 		Next
 		Call Print_to_TextBox("")
@@ -279,7 +270,7 @@ Partial Friend Class EndUser_Window
 		Dim nextCh As Integer
 		Dim loadSaveMode As Integer
 		'----------------------------------------------------------------------
-		loadSaveMode = (saveOrLoad = 1)
+		loadSaveMode = (saveOrLoad = iSave)
 		result = 0
 		' Any file error jumps to BadFile. It shows only the first error, sets result to -1, and
 		' resumes at the next line, so the result checks below then leave the routine.
@@ -378,11 +369,10 @@ BadFile:
 		Call METHOD_StartStopButton_Click()
 	End Sub
 	Private Sub Load_button_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles load_button.Click
-		' Passing 2 here selects load; Save passes 1.
-		Call SaveOrLoad_DataAndState(-1, 2, -1, -1, -1, -1, -1, gEndUser_GRAPHICS)
+		Call SaveOrLoad_DataAndState(-1, iLoad, -1, -1, -1, -1, -1, gEndUser_GRAPHICS)
 	End Sub
 	Private Sub Save_button_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Save_button.Click
-		Call SaveOrLoad_DataAndState(-1, 1, -1, -1, -1, -1, -1, gEndUser_GRAPHICS)
+		Call SaveOrLoad_DataAndState(-1, iSave, -1, -1, -1, -1, -1, gEndUser_GRAPHICS)
 	End Sub
 	Private Sub Setup_Button_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Setup_Button.Click
 		Call instruNet_Setup_Dialog.DefInstance.ShowDialog()
