@@ -4,7 +4,7 @@
  * There is no instruNet hardware (and no Windows) here, so this library simulates one small
  * system and answers the driver calls that this project's VB code makes -- only those: it was
  * written from the callers in 003_Project1/src (Interface_Utilities.vb, Digitize_Utilities.vb,
- * instruNet_Setup_Dialog.vb) and the EndUser windows of 001 and 004, and from DESIGN.md section 6.
+ * instruNet_Setup_Dialog.vb) and the EndUser windows of 001 and 004.
  * Mono maps "iNet32.dll" onto libiNet32.so:  gcc -shared -fPIC -O2 -o libiNet32.so iNet32.c -lm
  *
  * The simulated system:
