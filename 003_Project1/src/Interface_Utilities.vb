@@ -622,6 +622,7 @@ Get_iWp_LicenseState_Safe_err:
                         End If
                     End If
                     If (StrComp(variableName, "TimingParams_Start", CompareMethod.Binary) = 0) Then
+                        'The start record carries no setting.
                     ElseIf (StrComp(variableName, "TimingParams_End", CompareMethod.Binary) = 0) Then
                         Exit Do
                     ElseIf (StrComp(variableName, "gNumScans", CompareMethod.Binary) = 0) Then
@@ -830,6 +831,7 @@ Get_iWp_LicenseState_Safe_err:
                             If (dS >= gBox(bS).numDisp) Then EndProgram_iNet("AddDisp Err")
                         End If
                         If StrComp(variableName, "DisplayInfo_Start", CompareMethod.Binary) = 0 Then
+                            'The start record carries no setting.
                         ElseIf StrComp(variableName, "DisplayInfo_End", CompareMethod.Binary) = 0 Then
                             Exit Do
                         ElseIf StrComp(variableName, "left", CompareMethod.Binary) = 0 Then
